@@ -1,0 +1,29 @@
+Public Class frm_editEID
+
+
+#Region "1"
+
+    Private Sub tmCancel_Click(sender As Object, e As EventArgs) Handles fe_bu_cancel.Click
+        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
+    End Sub
+
+#End Region
+
+#Region "2"
+
+    ''' <summary>
+    ''' Setting DialogResult closes a modal dialog, so non-numeric input or input outside 1–65535
+    ''' only beeps and leaves it open.
+    ''' </summary>
+    Private Sub fc_bu_OK_Click(sender As Object, e As EventArgs) Handles fe_bu_OK.Click
+        If IsNumeric(fc_tb_eid.Text) AndAlso CInt(fc_tb_eid.Text) >= 1 And CInt(fc_tb_eid.Text) <= 65535 Then
+            Me.DialogResult = DialogResult.OK
+        Else
+            Beep()
+        End If
+    End Sub
+
+#End Region
+
+End Class
