@@ -132,7 +132,7 @@ Partial Public Class EitEditorForm
         dt_starttime.Value = .dStartTime
 
         'duration (UTC)
-        dt_duration.Text = .dDuration
+        dt_duration.Value = .dDuration
 
         'free_CA_mode
         cb_ca.Checked = .bCA

@@ -118,7 +118,7 @@ Partial Public Class EitEditorForm
                                 ' All files picked in one dialog share a folder, so the first name
                                 ' gives the folder for every item, e.g. "C:\rec\a.eit" gives
                                 ' "C:\rec".
-                                Dim s_New As String = Strings.Left(dlg_open.FileName, InStrRev(dlg_open.FileName, "\") - 1)
+                                Dim s_New As String = Strings.Left(dlg_open.FileName, InStrRev(dlg_open.FileName, IO.Path.DirectorySeparatorChar) - 1)
                                 ' The registry is written only when the folder differs, so opening
                                 ' more files from the same folder does not write it again.
                                 If s_New <> sDefEITPath Then
@@ -255,7 +255,7 @@ Partial Public Class EitEditorForm
                     .InitialDirectory = sDefECDPath
                     ' Keeps only the part after the last backslash, so the dialog opens in the ECD
                     ' folder instead of the .eit folder, e.g. "C:\rec\show" gives "show".
-                    .FileName = Strings.Right(.FileName, Len(.FileName) - InStrRev(.FileName, "\"))
+                    .FileName = Strings.Right(.FileName, Len(.FileName) - InStrRev(.FileName, IO.Path.DirectorySeparatorChar))
                     'set CatCode
                     Select Case sLang
                         Case Is = "DE"
@@ -484,12 +484,16 @@ Partial Public Class EitEditorForm
             ' The sender is a Form only for the Closing event; setting Cancel there keeps the
             ' window open, while a menu click has nothing to cancel.
             If TypeOf (sender) Is Form Then
-                CType(e, FormClosingEventArgs).Cancel = True
+                CType(e, System.ComponentModel.CancelEventArgs).Cancel = True
             End If
             Exit Sub
         End If
 
         'terminate app
+        ' A window that is closing ends the app by itself; the menu item closes it without asking
+        ' again.
+        If TypeOf (sender) Is Form Then Exit Sub
+        RemoveHandler Me.Closing, AddressOf tmFM_quit_Click
         Application.Exit()
     End Sub
 

@@ -265,7 +265,7 @@ Partial Public Class EitEditorForm
             ' The .ts.meta and .jpg loaded below are found by cutting four characters off sfn,
             ' which assumes a ".eit" extension: "rec.eit" yields "rec.ts.meta" and "rec.jpg".
             EitFiles(iCurEIT).sFileName = sfn
-            pos = InStrRev(sfn, "\")
+            pos = InStrRev(sfn, IO.Path.DirectorySeparatorChar)
             EitFiles(iCurEIT).sFNshort = Strings.Right(sfn, Len(sfn) - pos)
 
             'EIT auslesen:
@@ -530,7 +530,7 @@ Partial Public Class EitEditorForm
         Dim sFns As String = EitFiles(iCurEIT).sFNshort
         If EitFiles(iCurEIT).sFileName <> sfn Then      'wenn Datei umbenannt wurde, aktualisiere die Tabellendaten
             EitFiles(iCurEIT).sFileName = sfn
-            z01 = InStrRev(sfn, "\")
+            z01 = InStrRev(sfn, IO.Path.DirectorySeparatorChar)
             EitFiles(iCurEIT).sFNshort = Strings.Right(sfn, Len(sfn) - z01)
             tmSetToolStripButton("chgname&text", sFns, EitFiles(iCurEIT).sFNshort)
             Me.Text = AppVersion & "  |  " & EitFiles(iCurEIT).sFileName

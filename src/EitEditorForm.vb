@@ -24,7 +24,6 @@ Partial Public Class EitEditorForm
     Public bBusy As Boolean
     Public bCustomCPDs As Boolean
     Public aCPDpaths() As uCPDpathsType
-    Public ContentNibbleGroups()() As String
 
     'Wird vom Windows Form-Designer benötigt.
     Private components As System.ComponentModel.IContainer

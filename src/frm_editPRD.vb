@@ -11,7 +11,7 @@ Public Class frm_editPRD
 
             ' With any other sLang the title stays empty, because the designer sets no Text for
             ' this form.
-            Select Case frm_EIT.sLang
+            Select Case EitEditorForm.sLang
                 Case "DE"
                     Me.Text = "edEIT - PRD: Editieren"
                 Case "ES"
@@ -24,7 +24,7 @@ Public Class frm_editPRD
 
         Else
 
-            Select Case frm_EIT.sLang
+            Select Case EitEditorForm.sLang
                 Case "DE"
                     Me.Text = "edEIT - PRD: Hinzufügen"
                 Case "ES"
@@ -67,7 +67,7 @@ Public Class frm_editPRD
         If Trim(fp_tb_lcode.Text) = "" Or Trim(fp_tb_fsk.Text) = "" Then
 
             ' Any language not listed here gets the English message.
-            Select Case frm_EIT.sLang
+            Select Case EitEditorForm.sLang
                 Case "DE"
                     MsgBox("Die Felder 'Ländercode' und 'FSK' sind Pflichtfelder " & vbCrLf & "und müssen angegeben werden!", 16, "edEIT - Warnung")
                 Case "ES"
@@ -92,7 +92,7 @@ Public Class frm_editPRD
             bCheckrange = True
         Else
 
-            Select Case frm_EIT.sLang
+            Select Case EitEditorForm.sLang
                 Case "DE"
                     MsgBox("Der Wert im Feld 'FSK' muss eine Zahl zwischen 0 und 255 sein.", 16, "edEIT - Warnung")
                 Case "ES"
