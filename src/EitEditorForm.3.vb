@@ -25,6 +25,7 @@ Partial Public Class EitEditorForm
     Private Sub tmGetMaskChgEIT(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles dt_starttime.ValueChanged, cb_ca.CheckedChanged,
                 cb_cd_kat.TextChanged, cb_cd_genre.TextChanged, tb_cd_user.Leave,
+                cb_cd_kat.SelectedIndexChanged, cb_cd_genre.SelectedIndexChanged,
                 tb_ued_lang.TextChanged, tb_ued_title.TextChanged, tb_ued_desc.TextChanged,
                 tb_content_lang.TextChanged, tb_content.TextChanged, dt_duration.ValueChanged
 

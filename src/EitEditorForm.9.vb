@@ -1,7 +1,7 @@
 Partial Public Class EitEditorForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub tmsetCDGenreItems() Handles cb_cd_kat.TextChanged
+    Private Sub tmsetCDGenreItems() Handles cb_cd_kat.TextChanged, cb_cd_kat.SelectedIndexChanged
         Dim istr As Integer
 
         If cb_cd_kat.Text <> "" Then
