@@ -490,9 +490,7 @@ Partial Public Class EitEditorForm
         End If
 
         'terminate app
-        ' A window that is closing ends the app by itself; the menu item closes it without asking
-        ' again.
-        If TypeOf (sender) Is Form Then Exit Sub
+        ' Exit raises Closing again, which must not ask a second time.
         RemoveHandler Me.Closing, AddressOf tmFM_quit_Click
         Application.Exit()
     End Sub
