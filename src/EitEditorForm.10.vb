@@ -102,7 +102,7 @@ Partial Public Class EitEditorForm
                     bW(0) = bCS(0)
                     bRetS(0) = vCS(0)
                     iEvLenWork(1) = 0
-                    ' A one-element placeholder has UBound 0, so the copy below skips it.
+                    ' The placeholder's length is 0, so the copy below skips it.
                     ReDim ateil(1)(0)
                     bW(1) = False
                 Else
@@ -122,7 +122,7 @@ Partial Public Class EitEditorForm
                     abEIT(i2) = vCS(iC)
                     i2 = i2 + 1
                 End If
-                If UBound(ateil(iC)) > 0 Then
+                If iEvLenWork(iC) > 0 Then
                     For [iS] = 0 To UBound(ateil(iC))
                         abEIT(i2) = ateil(iC)([iS])
                         i2 = i2 + 1
@@ -323,7 +323,7 @@ Partial Public Class EitEditorForm
                 Next iCount
                 ilextagsave = 0
                 For iCount = 0 To iSaveLenIp
-                    ilextagsave += CInt(IIf(uEIT.bbEEDCS, 1, 0)) + UBound(tauFormat(iCount).bOP)
+                    ilextagsave += tauFormat(iCount).bOP.Length
                 Next iCount
             End If
         End If

@@ -1,6 +1,9 @@
 Imports System.Reflection
 Imports System.Threading
 
+' Windows Forms under Mono takes one UI thread at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Test helpers: run a test on a UI thread of its own, reach the program's forms, controls and
 ''' routines, answer its modal windows and make small .eit files.
