@@ -443,6 +443,7 @@ Partial Public Class EitEditorForm
                     .bID(0) = Convert.ToByte(Microsoft.VisualBasic.Left(sEidHex, 2), 16)
                     .bID(1) = Convert.ToByte(Microsoft.VisualBasic.Right(sEidHex, 2), 16)
                     tb_eventid.Text = frm_editEID.fc_tb_eid.Text
+                    .bEITChg = True
                     ' The same first-change rule applies here as in the item handler.
                     If .sStatus <> "changed" Then
                         Call tmSetToolStripButton("addsuffix", EitFiles(iCurEIT).sFNshort, "")

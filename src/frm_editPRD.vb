@@ -105,7 +105,7 @@ Public Class frm_editPRD
 
         End If
 
-        If bCheckrange = True Or bPreload = True Then
+        If bCheckrange = True Then
             Me.DialogResult = DialogResult.OK
             Me.Close()
         End If

@@ -159,6 +159,8 @@ Public Class JobTests
                  Raise(C(Of Label)(f, "l_eventid"), "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))
                  Assert.True(m.Done)
                  Assert.Equal({2, 1}, Cur(f).bID)
+                 Click(f, "tmFM_save")
+                 Assert.Equal({2, 1}, File.ReadAllBytes(Cur(f).sFileName).Take(2).Select(Function(x) CInt(x)))
                  Dim start As New Date(2027, 1, 2, 3, 4, 5)
                  C(Of DateTimePicker)(f, "dt_starttime").Value = start
                  C(Of DateTimePicker)(f, "dt_duration").Value = Today.AddMinutes(125)
@@ -247,9 +249,12 @@ Public Class JobTests
                  Assert.Equal(2, g.Rows.Count)
                  g.Rows(1).Selected = True
                  m.Dlg("frm_editPRD", Sub(d)
-                                          Fill(d, "fp_tb_fsk", "16")
+                                          Fill(d, "fp_tb_fsk", "300")
                                           Press(d, "fp_bu_ok")
-                                      End Sub)
+                                      End Sub).Box(DialogResult.OK).Dlg("frm_editPRD", Sub(d)
+                                                                                           Fill(d, "fp_tb_fsk", "16")
+                                                                                           Press(d, "fp_bu_ok")
+                                                                                       End Sub)
                  Raise(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, 1))
                  Assert.Equal("16", CStr(g.Rows(1).Cells(2).Value))
                  g.Rows(0).Selected = True
@@ -257,7 +262,8 @@ Public Class JobTests
                  Click(f, "bu_delpd")
                  Assert.True(m.Done)
                  Assert.Equal({"GBR"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray)
-                 Assert.Equal(3, m.Seen.Count)
+                 Assert.Equal(4, m.Seen.Count)
+                 Assert.Contains("between 0 and 255", m.Seen(2))
                  Assert.Contains("mandatory", m.Seen(0))
                  Assert.Contains("between 0 and 255", m.Seen(1))
              End Sub)
