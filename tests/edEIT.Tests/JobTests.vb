@@ -25,15 +25,15 @@ Public Class JobTests
         Return C(Of ToolStrip)(f, "ChannelToolStrip").Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray
     End Function
 
-    Private Shared Sub Fill(d As Form, ParamArray nameValue() As String)
-        For i As Integer = 0 To nameValue.Length - 2 Step 2
-            d.Controls(nameValue(i)).Text = nameValue(i + 1)
-        Next
-    End Sub
-
-    Private Shared Sub Press(d As Form, name As String)
-        CType(d.Controls(name), Button).PerformClick()
-    End Sub
+    ''' <summary>Fills a dialog's fields (name, value, ...) and presses its button.</summary>
+    Private Shared Function Submit(button As String, ParamArray nameValue() As String) As Action(Of Form)
+        Return Sub(d)
+                   For i As Integer = 0 To nameValue.Length - 2 Step 2
+                       d.Controls(nameValue(i)).Text = nameValue(i + 1)
+                   Next
+                   CType(d.Controls(button), Button).PerformClick()
+               End Sub
+    End Function
 
     <Fact>
     Public Sub J01_StartsEmptyWithDefaultPreferences()
@@ -149,13 +149,8 @@ Public Class JobTests
         OnUi(Sub()
                  Dim f As EitEditorForm = Main()
                  f.tmOpenFile(WriteShow())
-                 Dim m As Modal = New Modal().Dlg("frm_editEID", Sub(d)
-                                                                     Fill(d, "fc_tb_eid", "0")
-                                                                     Press(d, "fe_bu_OK")
-                                                                 End Sub).Dlg("frm_editEID", Sub(d)
-                                                                                                  Fill(d, "fc_tb_eid", "513")
-                                                                                                  Press(d, "fe_bu_OK")
-                                                                                              End Sub)
+                 Dim m As Modal = New Modal().Dlg("frm_editEID", Submit("fe_bu_OK", "fc_tb_eid", "0")) _
+                     .Dlg("frm_editEID", Submit("fe_bu_OK", "fc_tb_eid", "513"))
                  Raise(C(Of Label)(f, "l_eventid"), "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))
                  Assert.True(m.Done)
                  Assert.Equal({2, 1}, Cur(f).bID)
@@ -232,29 +227,17 @@ Public Class JobTests
                  Dim f As EitEditorForm = Main()
                  f.tmOpenFile(WriteShow())
                  Dim g = C(Of DataGridView)(f, "ProductGrid")
-                 Dim m As Modal = New Modal().Dlg("frm_editPRD", Sub(d)
-                                                                     Fill(d, "fp_tb_lcode", "GBR", "fp_tb_fsk", "")
-                                                                     Press(d, "fp_bu_ok")
-                                                                 End Sub).Box(DialogResult.OK).Dlg("frm_editPRD", Sub(d)
-                                                                                                                      Fill(d, "fp_tb_fsk", "300")
-                                                                                                                      Press(d, "fp_bu_ok")
-                                                                                                                  End Sub).Box(DialogResult.OK).Dlg("frm_editPRD", Sub(d)
-                                                                                                                                                                       Fill(d, "fp_tb_fsk", "15")
-                                                                                                                                                                       Press(d, "fp_bu_ok")
-                                                                                                                                                                   End Sub)
+                 Dim m As Modal = New Modal().Dlg("frm_editPRD", Submit("fp_bu_ok", "fp_tb_lcode", "GBR", "fp_tb_fsk", "")).Box(DialogResult.OK) _
+                     .Dlg("frm_editPRD", Submit("fp_bu_ok", "fp_tb_fsk", "300")).Box(DialogResult.OK) _
+                     .Dlg("frm_editPRD", Submit("fp_bu_ok", "fp_tb_fsk", "15"))
                  Click(f, "bu_addpd")
                  Assert.Equal(2, g.Rows.Count)
-                 m.Dlg("frm_editPRD", Sub(d) Press(d, "fp_bu_ok"))
+                 m.Dlg("frm_editPRD", Submit("fp_bu_ok"))
                  Click(f, "bu_addpd")
                  Assert.Equal(2, g.Rows.Count)
                  g.Rows(1).Selected = True
-                 m.Dlg("frm_editPRD", Sub(d)
-                                          Fill(d, "fp_tb_fsk", "300")
-                                          Press(d, "fp_bu_ok")
-                                      End Sub).Box(DialogResult.OK).Dlg("frm_editPRD", Sub(d)
-                                                                                           Fill(d, "fp_tb_fsk", "16")
-                                                                                           Press(d, "fp_bu_ok")
-                                                                                       End Sub)
+                 m.Dlg("frm_editPRD", Submit("fp_bu_ok", "fp_tb_fsk", "300")).Box(DialogResult.OK) _
+                     .Dlg("frm_editPRD", Submit("fp_bu_ok", "fp_tb_fsk", "16"))
                  Raise(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, 1))
                  Assert.Equal("16", CStr(g.Rows(1).Cells(2).Value))
                  g.Rows(0).Selected = True
@@ -274,27 +257,17 @@ Public Class JobTests
         OnUi(Sub()
                  Dim f As EitEditorForm = Main()
                  f.tmOpenFile(WriteShow())
-                 Dim m As Modal = New Modal().Dlg("frm_editCPD", Sub(d)
-                                                                     Fill(d, "fc_cb_str", "9", "fc_cb_code", "03", "fc_tb_tag", "5", "fc_tb_text", "Stereo", "fc_tb_lang", "deu")
-                                                                     Press(d, "fc_bu_ok")
-                                                                 End Sub).Box(DialogResult.OK).Dlg("frm_editCPD", Sub(d)
-                                                                                                                      Fill(d, "fc_cb_str", "2", "fc_tb_tag", "")
-                                                                                                                      Press(d, "fc_bu_ok")
-                                                                                                                  End Sub).Box(DialogResult.OK).Dlg("frm_editCPD", Sub(d)
-                                                                                                                                                                       Fill(d, "fc_tb_tag", "5")
-                                                                                                                                                                       Press(d, "fc_bu_ok")
-                                                                                                                                                                   End Sub)
+                 Dim m As Modal = New Modal().Dlg("frm_editCPD", Submit("fc_bu_ok", "fc_cb_str", "9", "fc_cb_code", "03", "fc_tb_tag", "5", "fc_tb_text", "Stereo", "fc_tb_lang", "deu")).Box(DialogResult.OK) _
+                     .Dlg("frm_editCPD", Submit("fc_bu_ok", "fc_cb_str", "2", "fc_tb_tag", "")).Box(DialogResult.OK) _
+                     .Dlg("frm_editCPD", Submit("fc_bu_ok", "fc_tb_tag", "5"))
                  Click(f, "bu_addcpd")
                  Dim g = C(Of DataGridView)(f, "ComponentGrid")
                  Assert.Equal({"02", "03", "MPEG-1 L2 Audio, stereo", "5", "Stereo", "deu", "ISO/IEC 8859-9"},
                               Enumerable.Range(1, 7).Select(Function(i) CStr(g.Rows(2).Cells(i).Value)).ToArray)
                  g.Rows(2).Selected = True
-                 m.Dlg("frm_editCPD", Sub(d)
-                                          Assert.Equal("edEIT - CPD: Edit", d.Text)
-                                          Fill(d, "fc_tb_text", "Dolby")
-                                          Press(d, "fc_bu_ok")
-                                      End Sub)
+                 m.Dlg("frm_editCPD", Submit("fc_bu_ok", "fc_tb_text", "Dolby"))
                  Raise(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, 2))
+                 Assert.Equal("edEIT - CPD: Edit", Forms().frm_editCPD.Text)
                  Assert.Equal("Dolby", CStr(g.Rows(2).Cells(5).Value))
                  g.Rows(0).Selected = True
                  m.Box(DialogResult.Yes)
