@@ -163,7 +163,6 @@ End Module
 ''' and text of every message box answered, and folder|name that a file dialog offered.
 ''' </summary>
 Public Class Modal
-    Implements IDisposable
     Public ReadOnly Seen As New List(Of String)
     Private ReadOnly steps As New Queue(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
     Private ReadOnly answered As New HashSet(Of Form)
@@ -238,9 +237,4 @@ Public Class Modal
             End Sub))
         Return Me
     End Function
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        tmr.Stop()
-        tmr.Dispose()
-    End Sub
 End Class
