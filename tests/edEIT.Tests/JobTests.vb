@@ -8,19 +8,6 @@ Public Class JobTests
         Return C(Of ToolStripMenuItem)(f, name)
     End Function
 
-    Private Shared Sub Click(f As EitEditorForm, name As String)
-        Dim o As Object = f.GetType.GetProperty(name, Flags).GetValue(f)
-        If TypeOf o Is ToolStripItem Then CType(o, ToolStripItem).PerformClick() Else CType(o, Button).PerformClick()
-    End Sub
-
-    Private Shared Function Txt(f As EitEditorForm, name As String) As Control
-        Return C(Of Control)(f, name)
-    End Function
-
-    Private Shared Function Cur(f As EitEditorForm) As EitEditorForm.uEITfileType
-        Return f.EitFiles(f.iCurEIT)
-    End Function
-
     Private Shared Function Buttons(f As EitEditorForm) As String()
         Return C(Of ToolStrip)(f, "ChannelToolStrip").Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray
     End Function

@@ -18,10 +18,6 @@ Public Class RuleTests
         Return File.ReadAllBytes(p)
     End Function
 
-    Private Shared Function Cur(f As EitEditorForm) As EitEditorForm.uEITfileType
-        Return f.EitFiles(f.iCurEIT)
-    End Function
-
     ''' <summary>The descriptors after the header: tag and whole descriptor bytes.</summary>
     Private Shared Function Descriptors(eit As Byte()) As List(Of Byte())
         Dim r As New List(Of Byte())
@@ -168,21 +164,21 @@ Public Class RuleTests
         OnUi(Sub()
                  Dim f As EitEditorForm = Main()
                  For Each cs In {"tmPM_charset_none", "tmPM_charset_ISO_8859_9", "tmPM_charset_UTF_8"}
-                     C(Of ToolStripMenuItem)(f, cs).PerformClick()
-                     C(Of ToolStripMenuItem)(f, "tmFM_new").PerformClick()
-                     C(Of Control)(f, "tb_ued_lang").Text = "deu"
-                     C(Of Control)(f, "tb_ued_title").Text = "Ärger " & New String("t"c, 150)
-                     C(Of Control)(f, "tb_ued_desc").Text = New String("d"c, 120)
-                     C(Of Control)(f, "tb_content").Text = String.Concat(Enumerable.Range(0, 70).Select(Function(i) "Zeile " & i & " äöü" & vbCrLf))
+                     Click(f, cs)
+                     Click(f, "tmFM_new")
+                     Txt(f, "tb_ued_lang").Text = "deu"
+                     Txt(f, "tb_ued_title").Text = "Ärger " & New String("t"c, 150)
+                     Txt(f, "tb_ued_desc").Text = New String("d"c, 120)
+                     Txt(f, "tb_content").Text = String.Concat(Enumerable.Range(0, 70).Select(Function(i) "Zeile " & i & " äöü" & vbCrLf))
                      Dim op = C(Of DataGridView)(f, "dgv_op")
                      op.Rows.Add("Regie", "Hans")
                      op.Rows(0).Cells(1).Value = "Hans Müller"
                      Dim saved As Byte() = Save(f)
-                     Assert.Equal(saved.Length.ToString, C(Of Control)(f, "rtb_eit_len").Text)
+                     Assert.Equal(saved.Length.ToString, Txt(f, "rtb_eit_len").Text)
                  Next
                  Dim g As EitEditorForm = Open(ShowEit)
-                 Assert.Equal(ShowEit.Length.ToString, C(Of Control)(g, "rtb_eit_len").Text)
-                 Assert.Equal(Save(g).Length.ToString, C(Of Control)(g, "rtb_eit_len").Text)
+                 Assert.Equal(ShowEit.Length.ToString, Txt(g, "rtb_eit_len").Text)
+                 Assert.Equal(Save(g).Length.ToString, Txt(g, "rtb_eit_len").Text)
              End Sub)
     End Sub
 
@@ -218,10 +214,10 @@ Public Class RuleTests
                  C(Of TabControl)(f, "MainTabControl").SelectedIndex = 1
                  C(Of DateTimePicker)(f, "dt_m_rectime").Value = New Date(1970, 1, 2, 0, 0, 0, DateTimeKind.Utc).ToLocalTime
                  C(Of DateTimePicker)(f, "dt_m_len").Value = Today.AddMinutes(1)
-                 C(Of Control)(f, "tb_m_packetsize").Text = ""
+                 Txt(f, "tb_m_packetsize").Text = ""
                  C(Of CheckBox)(f, "cb_m_scrambled").Checked = True
                  C(Of CheckBox)(f, "cb_m_scrambled").Checked = False
-                 C(Of ToolStripMenuItem)(f, "tmFM_save").PerformClick()
+                 Click(f, "tmFM_save")
                  Assert.Equal({"1:0:19:283D:3FB:1:C00000:0:0:0:", "Grüße aus Köln", "Eine Beschreibung", "86400", "", "5400000", "123456", "f:0,c:00000"},
                               File.ReadAllLines(Path.ChangeExtension(eitFile, ".ts.meta")))
              End Sub)

@@ -64,6 +64,22 @@ Public Module Ui
         Return CType(o.GetType.GetProperty(name, Flags).GetValue(o), T)
     End Function
 
+    ''' <summary>A control of a form, by its field name.</summary>
+    Public Function Txt(f As edEIT.EitEditorForm, name As String) As Control
+        Return C(Of Control)(f, name)
+    End Function
+
+    ''' <summary>Clicks a menu item or button of the main form, by its field name.</summary>
+    Public Sub Click(f As edEIT.EitEditorForm, name As String)
+        Dim o As Object = f.GetType.GetProperty(name, Flags).GetValue(f)
+        If TypeOf o Is ToolStripItem Then CType(o, ToolStripItem).PerformClick() Else CType(o, Button).PerformClick()
+    End Sub
+
+    ''' <summary>The file on display.</summary>
+    Public Function Cur(f As edEIT.EitEditorForm) As edEIT.EitEditorForm.uEITfileType
+        Return f.EitFiles(f.iCurEIT)
+    End Function
+
     ''' <summary>Calls a routine of a form, private ones too.</summary>
     Public Function Cl(o As Object, name As String, ParamArray args() As Object) As Object
         Return o.GetType.GetMethod(name, Flags).Invoke(o, args)
