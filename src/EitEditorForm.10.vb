@@ -331,9 +331,9 @@ Partial Public Class EitEditorForm
         ' now the real length of the Descriptor
 
         ilenOPItms = ilextagsave + aeBuf.Length
-        ' Number of the last descriptor: 600 bytes with a limit of 249 give Int(2.41) = 2, so
-        ' descriptors 0, 1 and 2 are written.
-        iFirstSaveIp = Int(ilenOPItms / iMaxSplit)
+        ' Number of the last descriptor: 600 bytes with a limit of 249 give 599 \ 249 = 2, so
+        ' descriptors 0, 1 and 2 are written; 249 bytes fill descriptor 0 alone.
+        iFirstSaveIp = (ilenOPItms - 1) \ iMaxSplit
 
         lOPitem = 0
         For iSave = 0 To iFirstSaveIp
@@ -351,7 +351,7 @@ Partial Public Class EitEditorForm
                 ' Text bytes in this descriptor are what remains of ipt after its item chunk.
                 i2 = i2 - tauFormat(iSave).bOP.Length
             End If
-            iEvLen = IIf(ipt = 0, 0, CInt(IIf(uEIT.bbEEDCS, 1, 0)) + ipt)
+            iEvLen = CInt(IIf(uEIT.bbEEDCS And i2 > 0, 1, 0)) + ipt
 
             i1 = UBound(abEIT)
             ' 8 bytes: tag, length, number byte, three language bytes, item length and text
@@ -394,7 +394,7 @@ Partial Public Class EitEditorForm
                 i1 += 1
             End If
 
-            abEIT(i1) = CInt(IIf(uEIT.bbEEDCS, 1, 0)) + i2
+            abEIT(i1) = CInt(IIf(uEIT.bbEEDCS And i2 > 0, 1, 0)) + i2
             i1 += 1
 
 

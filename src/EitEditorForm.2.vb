@@ -354,7 +354,9 @@ Partial Public Class EitEditorForm
     Private Sub tmChgEEEDOPRowDel(ByVal sender As Object, _
                     ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) _
                     Handles dgv_op.RowsRemoved
-        ' Removing rows rebuilds the item list from the rows that remain.
+        ' Removing rows rebuilds the item list from the rows that remain. Mono removes the blank
+        ' entry row (the row past the others) when the grid is first shown: that changes no item.
+        If e.RowIndex >= dgv_op.Rows.Count Then Exit Sub
         Call tmChgEEDOPCell(Nothing, Nothing)
     End Sub
     Private Sub tmChgEEDOPCellKeyControl(ByVal sender As Object, _

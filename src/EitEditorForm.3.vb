@@ -243,7 +243,7 @@ Partial Public Class EitEditorForm
                     Case "tb_content"
                         ' Text that starts with a line break is refused. The stored text is put
                         ' back with editing off so that no change is recorded.
-                        If Microsoft.VisualBasic.Left(tb_content.Text, 2) = vbCrLf Then
+                        If Microsoft.VisualBasic.Left(tb_content.Text, 2) = vbCrLf Or Microsoft.VisualBasic.Left(tb_content.Text, 1) = vbLf Then
                             bfEdit = False
                             Beep()
                             tb_content.Text = .sEEDtext
@@ -433,7 +433,9 @@ Partial Public Class EitEditorForm
                             ' sMeta(5) counts 1/90000 second units, so 5400000 shows as 00:01:00
                             ' on today's date. The quotient is a Double that CInt rounds to whole
                             ' seconds.
-                            dt_m_len.Value = DateAdd("s", CInt(CLng(tb_m_len.Text) / 90000), Today)
+                            bmEdit = False                          ' the picker must not write back into the box
+                            dt_m_len.Value = DateAdd("s", CInt(Val(tb_m_len.Text) / 90000), Today)
+                            bmEdit = True
                             bFieldChanged = True
                         End If
                     Case "dt_m_len"                                 '.sMeta(5)

@@ -199,7 +199,7 @@ Partial Public Class EitEditorForm
             ' The .eit and the .ts.meta file are written only when their own change flag is set.
             If EitFiles(iCurEIT).bEITChg Then tmSaveFileEIT(EitFiles(iCurEIT).sFileName)
             ' The meta file sits next to the .eit file, e.g. "show.eit" gives "show.ts.meta".
-            If EitFiles(iCurEIT).bMetaChg Then tmSaveFileMETA(Replace(EitFiles(iCurEIT).sFileName, ".eit", ".ts.meta"))
+            If EitFiles(iCurEIT).bMetaChg Then tmSaveFileMETA(Strings.Left(EitFiles(iCurEIT).sFileName, Len(EitFiles(iCurEIT).sFileName) - 4) & ".ts.meta")
             EitFiles(iCurEIT).sStatus = "ready"
             tmSetToolStripButton("delsuffix", EitFiles(iCurEIT).sFNshort, "")
         End If
@@ -326,7 +326,7 @@ Partial Public Class EitEditorForm
                             ' The meta file is written whenever the current file has one, whether
                             ' changed or not, so it moves along to the new .eit name.
                             If EitFiles(iCurEIT).bMeta Then
-                                tmSaveFileMETA(Replace(.FileName, ".eit", ".ts.meta"))
+                                tmSaveFileMETA(Strings.Left(.FileName, Len(.FileName) - 4) & ".ts.meta")
                             End If
                         End If
                 End Select

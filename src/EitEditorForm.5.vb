@@ -106,6 +106,7 @@ Partial Public Class EitEditorForm
                     ' present, which keeps it from being added twice.
                     If MainTabControl.TabPages.Count = 1 Then MainTabControl.TabPages.Insert(1, tmTPmeta)
                 Else
+                    If MainTabControl.SelectedTab Is tmTPmeta Then MainTabControl.SelectedIndex = 0 ' Mono cannot remove the selected page
                     MainTabControl.TabPages.Remove(tmTPmeta)
                 End If
                 ' Restores the tab last used for this file, as recorded by tmTC_Click.
@@ -273,10 +274,10 @@ Partial Public Class EitEditorForm
             ' The 12 header bytes are not counted in l1, so a consistent file is exactly l1 + 12
             ' bytes long; e.g. a 200-byte file must declare l1 = 188.
             If UBound(arr) + 1 <> l1 + 12 Then                              'wenn Datei-Länge und Angabe in der Datei unterschiedlich sind
-                ' Only a shorter file lowers l1, to its last index minus 12 (a 150-byte file gives
-                ' 137); a longer file keeps the declared l1, and its extra bytes are reported
+                ' Only a shorter file lowers l1, to its last index minus 11 (a 150-byte file gives
+                ' 138); a longer file keeps the declared l1, and its extra bytes are reported
                 ' below as excess.
-                If UBound(arr) < l1 + 12 Then l1 = UBound(arr) - 12         'dann nimm die Datei-Länge (falls EIT kürzer ist)
+                If UBound(arr) < l1 + 12 Then l1 = UBound(arr) - 11         'dann nimm die Datei-Länge (falls EIT kürzer ist)
                 Select Case sLang
                     Case "DE"
                         MsgBox("Die Dateilänge weicht von den Angaben in" & vbCrLf & _
@@ -302,6 +303,7 @@ Partial Public Class EitEditorForm
 
                 ' Walks the descriptor area from the first byte after the header; each decoder
                 ' returns the position just past its own descriptor, so pos only moves forward.
+                Try                      ' a descriptor cut by the end of the file ends the decoding
                 Do While pos < l1 + 9    'Loop bis inkl. Ende der eigentlichen CRC-Summe
 
                     ' Hex gives uppercase digits without a leading zero, hence the cases "4D",
@@ -333,6 +335,8 @@ Partial Public Class EitEditorForm
 
                     End Select
                 Loop
+                Catch ex As IndexOutOfRangeException
+                End Try
 
                 'Warnung, wenn nicht standardkonformer Text gefunden wurde
                 If u1Txt <> 0 Or arr.Length - 1 > l1 + 11 Then

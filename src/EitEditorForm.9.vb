@@ -148,9 +148,9 @@ Partial Public Class EitEditorForm
                     abTmp = System.Text.Encoding.Default.GetBytes(.sEEDtext & strtmp)
                 End If
                 iLenTmp = UBound(abTmp) + 1
-                ' There is one chunk per full 249 bytes plus one, or per 248 bytes when each chunk
+                ' There is one chunk per 249 bytes or part of them, or per 248 bytes when each chunk
                 ' carries a charset byte. For example, 600 bytes without a charset give 3 chunks.
-                iCnt = CInt(Int(iLenTmp / iStyp)) + 1
+                iCnt = (iLenTmp - 1) \ iStyp + 1
 
                 ' Each chunk costs 8 framing bytes, plus one charset byte when sEEDtext is not
                 ' empty. So 600 bytes give 3 * 8 + 600 = 624.

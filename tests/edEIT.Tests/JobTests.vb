@@ -177,8 +177,13 @@ Public Class JobTests
         OnUi(Sub()
                  Dim f As EitEditorForm = Main()
                  f.tmOpenFile(WriteShow())
+                 ' Showing the Optional tab changes nothing; a leading line break (Mono's is a bare LF) is refused.
+                 C(Of TabControl)(f, "tmTC_eed").SelectedIndex = 1
+                 Application.DoEvents()
                  Txt(f, "tb_content").Text = vbCrLf & "x"
+                 Txt(f, "tb_content").Text = vbLf & "x"
                  Assert.Equal("Ein Text über alles.", Txt(f, "tb_content").Text)
+                 Assert.Equal({"show.eit", "Regie" & vbCrLf & "Hans Müller" & vbCrLf}, {Buttons(f)(0), Cur(f).sOPItms})
                  Txt(f, "tb_content").Text = "Neu"
                  Txt(f, "tb_content_lang").Text = "eng"
                  Dim op = C(Of DataGridView)(f, "dgv_op")
@@ -186,6 +191,8 @@ Public Class JobTests
                  op.Rows(0).Cells(1).Value = "Jane Doe"
                  Assert.Equal({"Neu", "eng", "Regie" & vbCrLf & "Jane Doe" & vbCrLf & "Kamera" & vbCrLf & "Eva" & vbCrLf},
                               {Cur(f).sEEDtext, Cur(f).sEEDlang, Cur(f).sOPItms})
+                 op.Rows.RemoveAt(0)
+                 Assert.Equal("Kamera" & vbCrLf & "Eva" & vbCrLf, Cur(f).sOPItms)
              End Sub)
     End Sub
 
@@ -324,15 +331,22 @@ Public Class JobTests
                  Dim eitFile As String = WriteShow(ShowMeta)
                  Dim other As String = Path.Combine(TempDir, "other.eit")
                  File.Copy(eitFile, other)
-                 Dim copy As String = Path.Combine(Path.GetDirectoryName(eitFile), "copy.eit")
+                 Dim copy As String = Path.Combine(Path.GetDirectoryName(eitFile), "copy.EIT")
                  f.tmOpenFile(other)
                  f.tmOpenFile(eitFile)
                  Dim m As Modal = New Modal().File(copy)
                  Click(f, "tmFM_saveAs")
-                 Assert.Equal({"other.eit", "copy.eit"}, Buttons(f))
+                 Assert.Equal({"other.eit", "copy.EIT"}, Buttons(f))
                  Assert.Equal(copy, Cur(f).sFileName)
-                 Assert.Equal(File.ReadAllBytes(eitFile).Length, File.ReadAllBytes(copy).Length)
+                 Dim saved As Byte() = File.ReadAllBytes(copy)
+                 Assert.Equal(File.ReadAllBytes(eitFile).Length, saved.Length)
                  Assert.Equal(ShowMeta, File.ReadAllLines(Path.ChangeExtension(copy, ".ts.meta")))
+                 ' Save of the upper-case name writes the changed .ts.meta beside it, not over it.
+                 C(Of TabControl)(f, "MainTabControl").SelectedIndex = 1
+                 Txt(f, "tb_m_tags").Text = "tag"
+                 Click(f, "tmFM_save")
+                 Assert.Equal(saved, File.ReadAllBytes(copy))
+                 Assert.Equal("tag", File.ReadAllLines(Path.ChangeExtension(copy, ".ts.meta"))(4))
                  m.File(other).Box(DialogResult.OK)
                  Click(f, "tmFM_saveAs")
                  Assert.Contains("The target file is open", m.Seen.Last)
@@ -382,6 +396,12 @@ Public Class JobTests
                  Assert.Equal(1, tabs.TabCount)
                  strip.Items(0).PerformClick()
                  Assert.Equal("Grüße aus Köln", Txt(f, "tb_ued_title").Text)
+                 Assert.Equal(1, tabs.SelectedIndex)
+                 ' With the cursor in a .meta field, a file without .ts.meta shows its .eit page.
+                 Txt(f, "tb_m_name").Focus()
+                 strip.Items(1).PerformClick()
+                 Assert.Equal({"Other", "0", "1"}, {Txt(f, "tb_ued_title").Text, CStr(tabs.SelectedIndex), CStr(tabs.TabCount)})
+                 strip.Items(0).PerformClick()
                  Assert.Equal(1, tabs.SelectedIndex)
                  Assert.Equal(f.AppVersion & "  |  " & eitFile, f.Text)
              End Sub)

@@ -107,6 +107,31 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub ExtendedTextOfWholeDescriptorsNoTextOrItemsAloneSaveConsistently()
+        OnUi(Sub()
+                 Dim m As New Modal()
+                 ' charset, text, items: 248 and 496 bytes with a charset, 249 without, an emptied text, items without text.
+                 For Each ext In {Tuple.Create(5, New String("x"c, 248), ""), Tuple.Create(5, New String("y"c, 496), ""), Tuple.Create(0, New String("z"c, 249), ""),
+                                Tuple.Create(5, "", ""), Tuple.Create(5, "", "Regie" & vbCrLf & "Hans" & vbCrLf)}
+                     Dim g As EitEditorForm = Open(Eit(New Date(2026, 1, 1), TimeSpan.Zero, Component(2, 3, 2, "deu", B("Stereo"))))
+                     g.EitFiles(g.iCurEIT).bEE = True
+                     g.EitFiles(g.iCurEIT).bbEEDCS = ext.Item1 <> 0
+                     g.EitFiles(g.iCurEIT).bEEDCS = CByte(ext.Item1)
+                     g.EitFiles(g.iCurEIT).sEEDtext = ext.Item2
+                     g.EitFiles(g.iCurEIT).sEEDlang = "deu"
+                     g.EitFiles(g.iCurEIT).sOPItms = ext.Item3
+                     Dim saved As Byte() = Save(g)
+                     Assert.Equal(saved.Length - 12, (saved(10) And 15) * 256 + saved(11))
+                     Assert.Equal(saved.Length, Cl(g, "tmGetEITSize", g.iCurEIT))
+                     Dim h As EitEditorForm = Open(saved, "back.eit")
+                     Assert.Equal({ext.Item2, ext.Item3, "0", CStr(If(ext.Item2 & ext.Item3 = "", 0, ext.Item1))}, {Cur(h).sEEDtext, Cur(h).sOPItms, CStr(Cur(h).iCntCP), CStr(If(Cur(h).bbEEDCS, Cur(h).bEEDCS, 0))})
+                 Next
+                 Application.DoEvents()
+                 Assert.Empty(m.Seen)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ComponentsContentAndRatingsRoundTripWithoutInactiveEntries()
         OnUi(Sub()
                  Dim f As EitEditorForm = Open(ShowEit)
@@ -140,7 +165,8 @@ Public Class RuleTests
     Public Sub LoadWarningsForWrongLengthAndStrayBytesStillOpenTheFile()
         OnUi(Sub()
                  Dim good As Byte() = ShowEit()
-                 Dim shorter As Byte() = good.Take(good.Length - 6).ToArray
+                 ' Cut inside the second component, which tells a length past the end.
+                 Dim shorter As Byte() = good.Take(good.Length - 12).ToArray
                  Dim longer As Byte() = good.Concat({1, 2, 3}).ToArray
                  Dim stray As Byte() = good.Take(12).Concat({&HAA}).Concat(good.Skip(12)).ToArray
                  stray(11) = CByte(stray(11) + 1)
@@ -150,9 +176,12 @@ Public Class RuleTests
                      i += 1
                      Dim f As EitEditorForm = Open(bytes, i & ".eit")
                      Assert.Equal("Grüße aus Köln", Cur(f).uED.sTitle)
+                     Dim saved As Byte() = Save(f)
+                     Assert.Equal(saved.Length - 12, (saved(10) And 15) * 256 + saved(11))
                  Next
                  Application.DoEvents()
                  Assert.Equal(2, m.Seen.Where(Function(s) s.Contains("has therefore been adapted")).Count)
+                 Assert.Equal(2, m.Seen.Where(Function(s) s.Contains("excess bytes")).Count)
                  Assert.Contains(m.Seen, Function(s) s.Contains("a total of 3 excess bytes"))
                  Assert.Contains("a total of 1 excess bytes", m.Seen.Last)
                  Assert.Equal(1, Main().EitFiles(3).iCntCP)
@@ -220,6 +249,18 @@ Public Class RuleTests
                  Click(f, "tmFM_save")
                  Assert.Equal({"1:0:19:283D:3FB:1:C00000:0:0:0:", "Grüße aus Köln", "Eine Beschreibung", "86400", "", "5400000", "123456", "f:0,c:00000"},
                               File.ReadAllLines(Path.ChangeExtension(eitFile, ".ts.meta")))
+                 ' A length typed at the caret stays as typed, also after the box was emptied.
+                 Dim lenBox = C(Of TextBox)(f, "tb_m_len")
+                 Dim picker = C(Of DateTimePicker)(f, "dt_m_len")
+                 lenBox.SelectAll()
+                 For Each typed As Char In "270000000" : lenBox.SelectedText = typed : Next
+                 Assert.Equal({"270000000", "00:50:00"}, {lenBox.Text, picker.Value.ToString("HH:mm:ss")})
+                 Click(f, "tmFM_save")
+                 Assert.Equal("270000000", File.ReadAllLines(Path.ChangeExtension(eitFile, ".ts.meta"))(5))
+                 lenBox.SelectAll()
+                 lenBox.SelectedText = ""
+                 For Each typed As Char In "90000" : lenBox.SelectedText = typed : Next
+                 Assert.Equal({"90000", "00:00:01"}, {lenBox.Text, picker.Value.ToString("HH:mm:ss")})
              End Sub)
     End Sub
 End Class
