@@ -29,6 +29,19 @@ Public Class RuleTests
         Return r
     End Function
 
+    ''' <summary>Opens a file of the given descriptors and gives it a German extended event with
+    ''' that charset (0: none), text and items, as the editor stores them.</summary>
+    Private Shared Function OpenWithExtended(cs As Byte, text As String, items As String, ParamArray descs()() As Byte) As EitEditorForm
+        Dim f As EitEditorForm = Open(Eit(New Date(2026, 1, 1), TimeSpan.Zero, descs))
+        f.EitFiles(f.iCurEIT).bEE = True
+        f.EitFiles(f.iCurEIT).bbEEDCS = cs <> 0
+        f.EitFiles(f.iCurEIT).bEEDCS = cs
+        f.EitFiles(f.iCurEIT).sEEDtext = text
+        f.EitFiles(f.iCurEIT).sEEDlang = "deu"
+        f.EitFiles(f.iCurEIT).sOPItms = items
+        Return f
+    End Function
+
     <Fact>
     Public Sub HeaderDateTimeDurationCaAndLengthBothWays()
         OnUi(Sub()
@@ -88,13 +101,7 @@ Public Class RuleTests
                  ' 600 bytes of text with items: without charset 249 bytes a descriptor, with one 248.
                  Dim text As String = String.Concat(Enumerable.Range(0, 60).Select(Function(i) "Satz " & i.ToString("00") & " ü."))
                  For Each cs As Byte In {0, 5}
-                     Dim g As EitEditorForm = Open(Eit(New Date(2026, 1, 1), TimeSpan.Zero))
-                     g.EitFiles(g.iCurEIT).bEE = True
-                     g.EitFiles(g.iCurEIT).bbEEDCS = cs <> 0
-                     g.EitFiles(g.iCurEIT).bEEDCS = cs
-                     g.EitFiles(g.iCurEIT).sEEDtext = text
-                     g.EitFiles(g.iCurEIT).sEEDlang = "deu"
-                     g.EitFiles(g.iCurEIT).sOPItms = "Regie" & vbCrLf & "Hans Müller" & vbCrLf
+                     Dim g As EitEditorForm = OpenWithExtended(cs, text, "Regie" & vbCrLf & "Hans Müller" & vbCrLf)
                      Dim saved As Byte() = Save(g)
                      Dim d = Descriptors(saved)
                      Assert.Equal(3, d.Count)
@@ -113,13 +120,7 @@ Public Class RuleTests
                  ' charset, text, items: 248 and 496 bytes with a charset, 249 without, an emptied text, items without text.
                  For Each ext In {Tuple.Create(5, New String("x"c, 248), ""), Tuple.Create(5, New String("y"c, 496), ""), Tuple.Create(0, New String("z"c, 249), ""),
                                 Tuple.Create(5, "", ""), Tuple.Create(5, "", "Regie" & vbCrLf & "Hans" & vbCrLf)}
-                     Dim g As EitEditorForm = Open(Eit(New Date(2026, 1, 1), TimeSpan.Zero, Component(2, 3, 2, "deu", B("Stereo"))))
-                     g.EitFiles(g.iCurEIT).bEE = True
-                     g.EitFiles(g.iCurEIT).bbEEDCS = ext.Item1 <> 0
-                     g.EitFiles(g.iCurEIT).bEEDCS = CByte(ext.Item1)
-                     g.EitFiles(g.iCurEIT).sEEDtext = ext.Item2
-                     g.EitFiles(g.iCurEIT).sEEDlang = "deu"
-                     g.EitFiles(g.iCurEIT).sOPItms = ext.Item3
+                     Dim g As EitEditorForm = OpenWithExtended(CByte(ext.Item1), ext.Item2, ext.Item3, Component(2, 3, 2, "deu", B("Stereo")))
                      Dim saved As Byte() = Save(g)
                      Assert.Equal(saved.Length - 12, (saved(10) And 15) * 256 + saved(11))
                      Assert.Equal(saved.Length, Cl(g, "tmGetEITSize", g.iCurEIT))
