@@ -294,7 +294,7 @@ Partial Public Class EitEditorForm
                     ' Length byte, optional charset byte, then the item text.
                     ipItemLen = 1 + CInt(IIf(uEIT.bbEEDCS, 1, 0)) + aeItmBuf.Length
 
-                    If ilextagsave + UBound(tauFormat(iSaveLenIp).bOP) > iMaxSplit Then
+                    If ilextagsave + ipItemLen > iMaxSplit Then
                         iSaveLenIp += 1
                         ReDim Preserve tauFormat(iSaveLenIp)
                         ilextagsave = ipItemLen
@@ -332,8 +332,9 @@ Partial Public Class EitEditorForm
 
         ilenOPItms = ilextagsave + aeBuf.Length
         ' Number of the last descriptor: 600 bytes with a limit of 249 give 599 \ 249 = 2, so
-        ' descriptors 0, 1 and 2 are written; 249 bytes fill descriptor 0 alone.
-        iFirstSaveIp = (ilenOPItms - 1) \ iMaxSplit
+        ' descriptors 0, 1 and 2 are written; 249 bytes fill descriptor 0 alone. Each item chunk
+        ' needs a descriptor of its own, even when the text is too short to fill them.
+        iFirstSaveIp = Math.Max((ilenOPItms - 1) \ iMaxSplit, iSaveLenIp)
 
         lOPitem = 0
         For iSave = 0 To iFirstSaveIp
@@ -344,7 +345,7 @@ Partial Public Class EitEditorForm
             End If
 
 
-            iMAx1 = ilenOPItms - (iSave * iMaxSplit)
+            iMAx1 = ipItemLen + aeBuf.Length - lOPitem          ' this chunk plus the text not yet written
             ipt = IIf(iMAx1 > iMaxSplit, iMaxSplit, iMAx1)
             i2 = ipt
             If iSave <= iSaveLenIp Then
@@ -657,7 +658,7 @@ Partial Public Class EitEditorForm
         ipit += 1
         abeit(ipit) = CByte(ilen)
         ipit += 1
-        For i2 = 0 To bytebuffer.Length - 1
+        For i2 = 0 To PRDlen - 1
             abeit(ipit) = bytebuffer(i2)
             ipit += 1
         Next i2

@@ -47,6 +47,16 @@ Partial Public Class EitEditorForm
                 ' Two-digit parts need the last two characters, so "ISO/IEC 8859-13" gives 13 - 4
                 ' = 9.
                 Return CByte(CInt(Microsoft.VisualBasic.Right(sText, 2)) - 4)
+            Case "ISO/IEC 8859"
+                Return 16
+            Case "ISO/IEC 10646"
+                Return 17
+            Case "KSX1001-2004"
+                Return 18
+            Case "GB-2312-1980"
+                Return 19
+            Case "BIG5 SUBSET OF ISO/IEC 10646"
+                Return 20
             Case "UTF-8"
                 Return 21
             Case Else

@@ -180,7 +180,7 @@ Partial Public Class EitEditorForm
                     Case 36
                         Select Case sLang
                             Case "DE" : sResult = "DVB UT, HD, für Hörgeschädigte"
-                            Case "ES" : sResult = "DVB UT, HD, para personas con discapacidad auditiva"
+                            Case "ES" : sResult = "DVB ST, HD, para personas con discapacidad auditiva"
                             Case "CS" : sResult = "DVB PT, HD, pro sluchově postižené"
                             Case Else : sResult = "DVB ST, HD for the hard of hearing"
                         End Select
@@ -241,7 +241,7 @@ Partial Public Class EitEditorForm
                     Case 1 : sResult = "H264/AVC, 4:3, 25Hz"
                     Case 3 : sResult = "H264/AVC, 16:9, 25Hz"
                     Case 4 : sResult = "H264/AVC, >16:9, 25Hz"
-                    Case 5 : sResult = "H265/AVC, 4:3, 30Hz"
+                    Case 5 : sResult = "H264/AVC, 4:3, 30Hz"
                     Case 7 : sResult = "H264/AVC, 16:9, 30Hz"
                     Case 8 : sResult = "H264/AVC, >16:9, 30Hz"
                     Case 11 : sResult = "H264/AVC, HD, 16:9, 25Hz"
@@ -312,13 +312,13 @@ Partial Public Class EitEditorForm
                             Case "CS" : sResult = "HE-AAC Audio, broadcast-mix, pro zrakově postižené"
                             Case Else : sResult = "HE-AAC Audio, broadcast-mix, for the visually impaired"
                         End Select
-                    Case 71
+                    Case 73
                         Select Case sLang
                             Case "DE" : sResult = "HE-AAC v2 Audio, receiver-mix, für Sehbehinderte"
                             Case "CS" : sResult = "HE-AAC v2 Audio, receiver-mix, pro zrakově postižené"
                             Case Else : sResult = "HE-AAC v2 Audio, receiver-mix, for the visually impaired"
                         End Select
-                    Case 72
+                    Case 74
                         Select Case sLang
                             Case "DE" : sResult = "HE-AAC v2 Audio, broadcast-mix, für Sehbehinderte"
                             Case "CS" : sResult = "HE-AAC v2 Audio, broadcast-mix, pro zrakově postižené"

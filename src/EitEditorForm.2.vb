@@ -148,9 +148,8 @@ Partial Public Class EitEditorForm
             tb_cd_user.Text = ""
             tb_cd_user.ReadOnly = True
         Else
-            ' The category list is read one slot past the nibble value. A nibble of 0 leaves the
-            ' category text as it was.
-            If .bCDNib1 > 0 Then cb_cd_kat.Text = ContentNibbles(.bCDNib1 + 1)
+            ' The category list is read one slot past the nibble value.
+            cb_cd_kat.Text = ContentNibbles(.bCDNib1 + 1)
             tmsetCDGenreItems()
             cb_cd_genre.Text = ContentNibbleGroups(.bCDNib1)(.bCDNib2)
             tb_cd_user.Text = .bCDUser.ToString
@@ -222,7 +221,7 @@ Partial Public Class EitEditorForm
             tb_m_svcref.Text = "" : tb_m_name.Text = "" : tb_m_desc.Text = ""
             dt_m_rectime.Value = Today : tb_m_tags.Text = "" : tb_m_len.Text = ""
             tb_m_filesize.Text = "" : MetaServiceDataTextBox.Text = ""
-            tb_m_packetsize.Text = ""
+            tb_m_packetsize.Text = "" : cb_m_scrambled.Checked = False
             ' Metadata fields are matched by position. If fewer entries are present, the fields
             ' that were cleared just above stay empty.
             For iCurChar = 0 To UBound(.sMeta)
@@ -362,6 +361,8 @@ Partial Public Class EitEditorForm
     Private Sub tmChgEEDOPCellKeyControl(ByVal sender As Object, _
                     ByVal e As DataGridViewEditingControlShowingEventArgs) _
                     Handles dgv_op.EditingControlShowing
+        ' The grid reuses its editing control, so the handler is removed before it is added.
+        RemoveHandler e.Control.KeyDown, AddressOf tmKeyDownEvents
         AddHandler e.Control.KeyDown, AddressOf tmKeyDownEvents
     End Sub
     Private Sub tmChgEEDOPCell(ByVal sender As Object, _

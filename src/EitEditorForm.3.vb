@@ -65,7 +65,7 @@ Partial Public Class EitEditorForm
                             End If
                         End If
                     Case "dt_duration"
-                        If Format(dt_duration.Value, "hh: mm:ss") <> Format(.dDuration, "hh:mm:ss") Then
+                        If Format(dt_duration.Value, "HH:mm:ss") <> Format(.dDuration, "HH:mm:ss") Then
                             .dDuration = dt_duration.Value
                             bFieldChanged = True
                             ' Same chaining as the start time: writing dt_m_len runs the metadata
@@ -135,7 +135,7 @@ Partial Public Class EitEditorForm
                             ' Checked on Leave. Values above 255 beep, revert to the stored value
                             ' and take the focus back, so the field cannot be left holding an
                             ' out-of-range number.
-                            If CInt(tb_cd_user.Text) <= 255 Then
+                            If Val(tb_cd_user.Text) <= 255 Then
                                 .bCDUser = tb_cd_user.Text
                                 bFieldChanged = True
                             Else
@@ -167,6 +167,7 @@ Partial Public Class EitEditorForm
                                 .uED.bDescCS = .bCS
 
                                 tb_ued_cs_title.Text = tmGetCharSetText(.bCS)
+                                tb_ued_cs_desc.Text = tmGetCharSetText(.bCS)
                             Else
                                 .uED.bbCST = False
                             End If

@@ -393,6 +393,8 @@ Partial Public Class EitEditorForm
                 Case Is = MsgBoxResult.Yes
                     'user picks OK and active .eit file is saved
                     tmFM_save.PerformClick()
+                    ' A cancelled Save As saves nothing: the file stays open.
+                    If EitFiles(iCurEIT).sStatus = "changed" Then bCancel = True
             End Select
         End If
 

@@ -463,7 +463,7 @@ Partial Public Class EitEditorForm
 
                 ' Expected form is "name,path"; fields after the second are ignored.
                 arr = Split(sLine, ",")             '#3 Feld parsen
-                If arr(0) <> "" And arr(1) <> "" Then '#4 Prüfen, ob beide Felder bestückt sind
+                If UBound(arr) > 0 AndAlso arr(0) <> "" AndAlso arr(1) <> "" Then '#4 Prüfen, ob beide Felder bestückt sind
 
                     ' Entries whose directory does not exist are dropped.
                     If IO.Directory.Exists(arr(1)) Then   '#5 Prüfen, ob Pfad wirklich existiert

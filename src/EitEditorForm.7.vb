@@ -16,6 +16,7 @@ Partial Public Class EitEditorForm
         ' Slot 0 exists even when no CPD is found. CPnum = -1 is what marks the list as empty.
         ReDim aut(0)
         CPnum = -1 'count of CPDs
+        Try
         While xmlread.Read
             Select Case xmlread.NodeType
                 Case Xml.XmlNodeType.Element
@@ -64,6 +65,11 @@ Partial Public Class EitEditorForm
                     End Select
             End Select
         End While
+        Catch ex As Xml.XmlException
+            ' A malformed file ends the reading; what could not be read counts as one faulty CPD.
+            CPnum += 1
+            ReDim Preserve aut(CPnum)
+        End Try
         xmlread.Close()
         xmlread = Nothing
 
@@ -212,7 +218,7 @@ Partial Public Class EitEditorForm
                 Case "CS" : msgresult = MsgBox("Soubor s tímto názvem již existuje!" & vbNewLine & vbNewLine & "Prepsat?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, "edEIT - Upozornění")
                 Case Else : msgresult = MsgBox("An .eit-File with this name already exists!" & vbNewLine & vbNewLine & "Overwerite?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, "edEIT - Warning")
             End Select
-            bBusy = True
+            bBusy = False
             If msgresult = MsgBoxResult.Yes Then
                 tmSaveFileEIT(sFNout)
             Else
@@ -271,6 +277,7 @@ Partial Public Class EitEditorForm
         ' A non-empty sNewVal always wins and is written back. An empty sNewVal only reads, so a
         ' setting cannot be cleared to "" through this parameter.
         If sNewVal <> "" And sCVal <> sNewVal Then sCVal = sNewVal : objRkey.SetValue(sKey, sCVal) 'neuen wert uebernehmen
+        objRkey.Close()
         Return sCVal  'neuen wert zurückgeben
     End Function
 

@@ -17,7 +17,7 @@ Public Class frm_editEID
     ''' only beeps and leaves it open.
     ''' </summary>
     Private Sub fc_bu_OK_Click(sender As Object, e As EventArgs) Handles fe_bu_OK.Click
-        If IsNumeric(fc_tb_eid.Text) AndAlso CInt(fc_tb_eid.Text) >= 1 And CInt(fc_tb_eid.Text) <= 65535 Then
+        If IsNumeric(fc_tb_eid.Text) AndAlso CInt(fc_tb_eid.Text) >= 1 AndAlso CInt(fc_tb_eid.Text) <= 65535 Then
             Me.DialogResult = DialogResult.OK
         Else
             Beep()

@@ -136,7 +136,8 @@ Public Class JobTests
         OnUi(Sub()
                  Dim f As EitEditorForm = Main()
                  f.tmOpenFile(WriteShow())
-                 Dim m As Modal = New Modal().Dlg("frm_editEID", Submit("fe_bu_OK", "fc_tb_eid", "0")) _
+                 Dim m As Modal = New Modal().Dlg("frm_editEID", Submit("fe_bu_OK", "fc_tb_eid", "")) _
+                     .Dlg("frm_editEID", Submit("fe_bu_OK", "fc_tb_eid", "0")) _
                      .Dlg("frm_editEID", Submit("fe_bu_OK", "fc_tb_eid", "513"))
                  Raise(C(Of Label)(f, "l_eventid"), "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))
                  Assert.True(m.Done)
@@ -212,6 +213,11 @@ Public Class JobTests
                  user.Text = "7"
                  Raise(user, "OnLeave", EventArgs.Empty)
                  Assert.Equal({4, 3, 7}, {Cur(f).bCDNib1, Cur(f).bCDNib2, Cur(f).bCDUser})
+                 ' Undefined content (first nibble 0) shows its own category, not the last file's.
+                 Dim undefined As String = Path.Combine(TempDir, "undefined.eit")
+                 File.WriteAllBytes(undefined, Eit(New Date(2026, 1, 1), TimeSpan.Zero, Desc(&H54, {0, 0})))
+                 f.tmOpenFile(undefined)
+                 Assert.Equal({"00 | Undefined content", "00 | Undefined content"}, {Txt(f, "cb_cd_kat").Text, Txt(f, "cb_cd_genre").Text})
              End Sub)
     End Sub
 
@@ -376,6 +382,13 @@ Public Class JobTests
                  Assert.False(C(Of TabControl)(f, "MainTabControl").Visible)
                  Assert.Equal(ShowEit, File.ReadAllBytes(eitFile))
                  Assert.Contains("unsaved changes", m.Seen(0))
+                 ' Yes, then a cancelled Save As, keeps an unnamed file open with its edits.
+                 Click(f, "tmFM_new")
+                 Txt(f, "tb_ued_title").Text = "Neu"
+                 m.Box(DialogResult.Yes).File(Nothing)
+                 Click(f, "tmFM_close")
+                 Assert.True(m.Done)
+                 Assert.Equal({"Unnamed-3.eit*", "Neu"}, {Buttons(f).Single, Cur(f).uED.sTitle})
              End Sub)
     End Sub
 
@@ -523,7 +536,7 @@ Public Class JobTests
     Public Sub J22_CustomCpdFoldersMakeAnImportSubmenu()
         Dim ini As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "edEIT_cpdpaths.ini")
         Dim dir As String = TempDir()
-        File.WriteAllLines(ini, {"# comment", "Mine," & dir, "Gone," & Path.Combine(dir, "missing")})
+        File.WriteAllLines(ini, {"# comment", "No comma", "Mine," & dir, "Gone," & Path.Combine(dir, "missing")})
         Try
             OnUi(Sub()
                      Dim f As EitEditorForm = Main()
@@ -558,7 +571,12 @@ Public Class JobTests
                  Click(f2, "tmFM_close")
                  m.File(meta).Box(DialogResult.No)
                  Click(f2, "tmEM_Meta2EIT")
+                 Assert.Empty(Buttons(f2))
+                 ' As from the command line: after the answer the program is no longer busy.
+                 m.Box(DialogResult.No)
+                 f2.tmOpenFile(meta)
                  Assert.True(m.Done)
+                 Assert.False(f2.tmIsBusy)
                  Assert.Empty(Buttons(f2))
              End Sub)
     End Sub

@@ -127,6 +127,16 @@ Public Class RuleTests
                      Dim h As EitEditorForm = Open(saved, "back.eit")
                      Assert.Equal({ext.Item2, ext.Item3, "0", CStr(If(ext.Item2 & ext.Item3 = "", 0, ext.Item1))}, {Cur(h).sEEDtext, Cur(h).sOPItms, CStr(Cur(h).iCntCP), CStr(If(Cur(h).bbEEDCS, Cur(h).bEEDCS, 0))})
                  Next
+                 ' Items over several descriptors with a short text or none: short items fill a descriptor up
+                 ' to 248 bytes (4 descriptors), items of 102 bytes go two to a descriptor (6 descriptors).
+                 Dim cast As String = String.Concat(Enumerable.Range(10, 30).Select(Function(i) "Rolle " & i & vbCrLf & "Schauspieler " & i & vbCrLf))
+                 Dim longCast As String = String.Concat(Enumerable.Range(0, 12).Select(Function(i) New String(ChrW(65 + i), 100) & vbCrLf))
+                 For Each ext In {Tuple.Create(cast, "Kurz", 4), Tuple.Create(longCast, "", 6)}
+                     Dim saved As Byte() = Save(OpenWithExtended(5, ext.Item2, ext.Item1))
+                     Assert.Equal(ext.Item3, Descriptors(saved).Count)
+                     Dim h As EitEditorForm = Open(saved, "cast.eit")
+                     Assert.Equal({ext.Item2, ext.Item1}, {Cur(h).sEEDtext, Cur(h).sOPItms})
+                 Next
                  Application.DoEvents()
                  Assert.Empty(m.Seen)
              End Sub)
@@ -145,6 +155,9 @@ Public Class RuleTests
                  Dim d = Descriptors(Save(f))
                  Assert.Equal({Desc(&H54, {&H14, 200}), Component(2, 3, 2, "deu", B(ChrW(5) & "Stereo")), Desc(&H55, B("AUT"), {16})},
                               d.Where(Function(x) x(0) = &H54 Or x(0) = &H50 Or x(0) = &H55).ToArray)
+                 ' A rating descriptor without entries is written back empty.
+                 Dim title As Byte() = ShortEvent("deu", B("T"), B("D"))
+                 Assert.Equal({title, Desc(&H55)}, Descriptors(Save(Open(Eit(New Date(2026, 1, 1), TimeSpan.Zero, Desc(&H55), title), "empty.eit"))))
              End Sub)
     End Sub
 
@@ -219,17 +232,22 @@ Public Class RuleTests
                  Dim ecd As String = Path.Combine(TempDir, "in.ecd")
                  File.WriteAllText(ecd, "<x><CPD Stream=""2"" Type=""03"" Tag=""3"" Text=""A""/><CPD Stream=""2"" Type=""03"" Tag=""3"" Text=""B""/>" &
                                    "<CPD Stream=""2"" Type=""ZZ"" Tag=""4"" Text=""C""/><CPD Stream=""8"" Type=""03"" Tag=""5"" Text=""D""/>" &
-                                   "<CPD Stream=""5"" Type=""0B"" Tag=""6"" Text=""E"" Charset=""UTF-8""/></x>")
+                                   "<CPD Stream=""5"" Type=""0B"" Tag=""6"" Text=""E"" Charset=""UTF-8""/>" &
+                                   "<CPD Stream=""6"" Type=""49"" Tag=""7"" Text=""F""/><CPD Stream=""6"" Type=""4A"" Tag=""8"" Text=""G""/></x>")
                  Dim m As Modal = New Modal().Box(DialogResult.No).Box(DialogResult.Yes)
                  Cl(f, "tmImportCPD", ecd)
                  Assert.Equal(1, Cur(f).iCntCP)
                  Cl(f, "tmImportCPD", ecd)
                  Assert.True(m.Done)
                  Assert.Contains("Defect CPD row(s): No. 1, No. 3, No. 4", m.Seen(0))
-                 Assert.Contains("(2)", m.Seen(0))
+                 Assert.Contains("(4)", m.Seen(0))
                  Dim g = C(Of DataGridView)(f, "ComponentGrid")
-                 Assert.Equal({"B", "E"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(5).Value)).ToArray)
-                 Assert.Equal("H264/AVC, HD, 16:9, 25Hz", CStr(g.Rows(1).Cells(3).Value))
+                 Assert.Equal({"B", "E", "F", "G"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(5).Value)).ToArray)
+                 Assert.Equal({"H264/AVC, HD, 16:9, 25Hz", "HE-AAC v2 Audio, receiver-mix, for the visually impaired", "HE-AAC v2 Audio, broadcast-mix, for the visually impaired"},
+                              {1, 2, 3}.Select(Function(i) CStr(g.Rows(i).Cells(3).Value)).ToArray)
+                 ' Every charset name written to an export reads back as its code.
+                 Assert.Equal({1, 2, 3, 4, 5, 6, 7, 9, 10, 11, 16, 17, 18, 19, 20, 21},
+                              {1, 2, 3, 4, 5, 6, 7, 9, 10, 11, 16, 17, 18, 19, 20, 21}.Select(Function(b) CInt(Cl(f, "tmGetCharSetCode", Cl(f, "tmGetCharSetText", CByte(b))))).ToArray)
              End Sub)
     End Sub
 
@@ -238,7 +256,12 @@ Public Class RuleTests
         OnUi(Sub()
                  Dim eitFile As String = WriteShow(ShowMeta)
                  Dim f As EitEditorForm = Main()
+                 Dim scrambled As String() = ShowMeta()
+                 scrambled(9) = "1"
+                 f.tmOpenFile(WriteShow(scrambled))
+                 Assert.True(C(Of CheckBox)(f, "cb_m_scrambled").Checked)
                  f.tmOpenFile(eitFile)
+                 Assert.False(C(Of CheckBox)(f, "cb_m_scrambled").Checked)
                  Assert.Equal(New Date(2025, 12, 15, 20, 15, 0, DateTimeKind.Utc).ToLocalTime, C(Of DateTimePicker)(f, "dt_m_rectime").Value)
                  Assert.Equal("01:30:00", C(Of DateTimePicker)(f, "dt_m_len").Value.ToString("HH:mm:ss"))
                  C(Of TabControl)(f, "MainTabControl").SelectedIndex = 1

@@ -19,7 +19,10 @@ Public Module Ui
     ''' </summary>
     Public Sub OnUi(body As Action)
         Dim err As Exception = Nothing
+        ' An exception in a handler that the message loop would only report fails the test.
+        Dim onThread As ThreadExceptionEventHandler = Sub(s, e) err = If(err, e.Exception)
         Dim t As New Thread(Sub()
+                                AddHandler Application.ThreadException, onThread
                                 Try
                                     Dim key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RegPath)
                                     For Each n As String In key.GetValueNames
@@ -32,6 +35,7 @@ Public Module Ui
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                                         f.Dispose()
                                     Next
+                                    RemoveHandler Application.ThreadException, onThread
                                 End Try
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
@@ -201,8 +205,15 @@ Public Class Modal
             If steps.Count > 0 AndAlso steps.Peek.Key(f) Then
                 ' Run from the message loop, not inside the tick, so that a window the action opens
                 ' is seen by the next tick.
+                ' What the action throws goes to Application.ThreadException, as a user's click would.
                 Dim act As Action(Of Form) = steps.Dequeue.Value
-                f.BeginInvoke(act, f)
+                f.BeginInvoke(New Action(Sub()
+                                             Try
+                                                 act(f)
+                                             Catch ex As Exception
+                                                 Application.OnThreadException(ex)
+                                             End Try
+                                         End Sub))
                 Exit For
             ElseIf steps.Count = 0 AndAlso f.GetType.Name = "MessageBoxForm" Then
                 ' A message box no step waits for is noted and closed, so a test fails, not hangs.
