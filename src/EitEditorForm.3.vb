@@ -135,7 +135,7 @@ Partial Public Class EitEditorForm
                             ' Checked on Leave. Values above 255 beep, revert to the stored value
                             ' and take the focus back, so the field cannot be left holding an
                             ' out-of-range number.
-                            If Val(tb_cd_user.Text) <= 255 Then
+                            If CInt(tb_cd_user.Text) <= 255 Then
                                 .bCDUser = tb_cd_user.Text
                                 bFieldChanged = True
                             Else
