@@ -386,14 +386,13 @@ Partial Public Class EitEditorForm
             bBusy = False
             'user picks cancel and no close active .eit file
             Select Case MyMsgBox
-                ' Only Cancel keeps the file open; Yes saves first, and any other answer closes
-                ' without saving.
+                ' Cancel keeps the file open; Yes saves first (and keeps it open if nothing was
+                ' saved), and any other answer closes without saving.
                 Case Is = MsgBoxResult.Cancel
                     bCancel = True
                 Case Is = MsgBoxResult.Yes
                     'user picks OK and active .eit file is saved
                     tmFM_save.PerformClick()
-                    ' A cancelled Save As saves nothing: the file stays open.
                     If EitFiles(iCurEIT).sStatus = "changed" Then bCancel = True
             End Select
         End If
