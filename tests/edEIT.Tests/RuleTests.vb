@@ -246,8 +246,8 @@ Public Class RuleTests
                  Assert.Equal({"H264/AVC, HD, 16:9, 25Hz", "HE-AAC v2 Audio, receiver-mix, for the visually impaired", "HE-AAC v2 Audio, broadcast-mix, for the visually impaired"},
                               {1, 2, 3}.Select(Function(i) CStr(g.Rows(i).Cells(3).Value)).ToArray)
                  ' Every charset name written to an export reads back as its code.
-                 Assert.Equal({1, 2, 3, 4, 5, 6, 7, 9, 10, 11, 16, 17, 18, 19, 20, 21},
-                              {1, 2, 3, 4, 5, 6, 7, 9, 10, 11, 16, 17, 18, 19, 20, 21}.Select(Function(b) CInt(Cl(f, "tmGetCharSetCode", Cl(f, "tmGetCharSetText", CByte(b))))).ToArray)
+                 Dim named As Integer() = {1, 2, 3, 4, 5, 6, 7, 9, 10, 11, 16, 17, 18, 19, 20, 21}
+                 Assert.Equal(named, named.Select(Function(b) CInt(Cl(f, "tmGetCharSetCode", Cl(f, "tmGetCharSetText", CByte(b))))).ToArray)
              End Sub)
     End Sub
 
