@@ -84,28 +84,28 @@ Partial Public Class EitEditorForm
         Me.gb_components = New System.Windows.Forms.GroupBox()
         Me.bu_delcpd = New System.Windows.Forms.Button()
         Me.bu_addcpd = New System.Windows.Forms.Button()
-        Me.ComponentGrid = New System.Windows.Forms.DataGridView()
+        Me.dgv_cp = New System.Windows.Forms.DataGridView()
         Me.id = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.styp = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Code = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Typ = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.RowNumberColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Nr = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Beschreibung = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Sprache = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Charset = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.ChannelToolStrip = New System.Windows.Forms.ToolStrip()
+        Me.tmTS = New System.Windows.Forms.ToolStrip()
         Me.gb_EIT = New System.Windows.Forms.GroupBox()
         Me.rtb_eit_len = New System.Windows.Forms.RichTextBox()
         Me.l_eit_len_bytes = New System.Windows.Forms.Label()
         Me.l_eit_len = New System.Windows.Forms.Label()
-        Me.MainTabControl = New System.Windows.Forms.TabControl()
+        Me.tmTC = New System.Windows.Forms.TabControl()
         Me.tmTPeit = New System.Windows.Forms.TabPage()
         Me.gb_jpg = New System.Windows.Forms.GroupBox()
         Me.pb_picon = New System.Windows.Forms.PictureBox()
         Me.gb_parentalevent = New System.Windows.Forms.GroupBox()
         Me.bu_delpd = New System.Windows.Forms.Button()
         Me.bu_addpd = New System.Windows.Forms.Button()
-        Me.ProductGrid = New System.Windows.Forms.DataGridView()
+        Me.dgv_pd = New System.Windows.Forms.DataGridView()
         Me.pid = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.p_lcode = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.p_fsk = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -134,7 +134,7 @@ Partial Public Class EitEditorForm
         Me.l_m_scrambled = New System.Windows.Forms.Label()
         Me.tb_m_packetsize = New System.Windows.Forms.TextBox()
         Me.l_m_packetsize = New System.Windows.Forms.Label()
-        Me.MetaServiceDataTextBox = New System.Windows.Forms.TextBox()
+        Me.tb_m_svcdata = New System.Windows.Forms.TextBox()
         Me.l_m_servicedata = New System.Windows.Forms.Label()
         Me.tb_m_filesize = New System.Windows.Forms.TextBox()
         Me.l_m_filesize = New System.Windows.Forms.Label()
@@ -157,14 +157,14 @@ Partial Public Class EitEditorForm
         Me.TabPage2.SuspendLayout()
         CType(Me.dgv_op, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.gb_components.SuspendLayout()
-        CType(Me.ComponentGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dgv_cp, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.gb_EIT.SuspendLayout()
-        Me.MainTabControl.SuspendLayout()
+        Me.tmTC.SuspendLayout()
         Me.tmTPeit.SuspendLayout()
         Me.gb_jpg.SuspendLayout()
         CType(Me.pb_picon, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.gb_parentalevent.SuspendLayout()
-        CType(Me.ProductGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.dgv_pd, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.gb_contentevent.SuspendLayout()
         Me.tmTPmeta.SuspendLayout()
         Me.SuspendLayout()
@@ -772,7 +772,7 @@ Partial Public Class EitEditorForm
         '
         Me.gb_components.Controls.Add(Me.bu_delcpd)
         Me.gb_components.Controls.Add(Me.bu_addcpd)
-        Me.gb_components.Controls.Add(Me.ComponentGrid)
+        Me.gb_components.Controls.Add(Me.dgv_cp)
         Me.gb_components.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.gb_components.ForeColor = System.Drawing.SystemColors.ControlDark
         Me.gb_components.Location = New System.Drawing.Point(11, 482)
@@ -804,11 +804,11 @@ Partial Public Class EitEditorForm
         Me.bu_addcpd.Text = "+"
         Me.bu_addcpd.UseVisualStyleBackColor = True
         '
-        'ComponentGrid
+        'dgv_cp
         '
-        Me.ComponentGrid.AllowUserToAddRows = False
-        Me.ComponentGrid.AllowUserToDeleteRows = False
-        Me.ComponentGrid.AllowUserToResizeRows = False
+        Me.dgv_cp.AllowUserToAddRows = False
+        Me.dgv_cp.AllowUserToDeleteRows = False
+        Me.dgv_cp.AllowUserToResizeRows = False
         DataGridViewCellStyle4.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle4.BackColor = System.Drawing.SystemColors.Control
         DataGridViewCellStyle4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -816,13 +816,13 @@ Partial Public Class EitEditorForm
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
-        Me.ComponentGrid.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle4
-        Me.ComponentGrid.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.ComponentGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.id, Me.styp, Me.Code, Me.Typ, Me.RowNumberColumn, Me.Beschreibung, Me.Sprache, Me.Charset})
-        Me.ComponentGrid.Location = New System.Drawing.Point(9, 19)
-        Me.ComponentGrid.MultiSelect = False
-        Me.ComponentGrid.Name = "dgv_cp"
-        Me.ComponentGrid.ReadOnly = True
+        Me.dgv_cp.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle4
+        Me.dgv_cp.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgv_cp.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.id, Me.styp, Me.Code, Me.Typ, Me.Nr, Me.Beschreibung, Me.Sprache, Me.Charset})
+        Me.dgv_cp.Location = New System.Drawing.Point(9, 19)
+        Me.dgv_cp.MultiSelect = False
+        Me.dgv_cp.Name = "dgv_cp"
+        Me.dgv_cp.ReadOnly = True
         DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle5.BackColor = System.Drawing.SystemColors.Control
         DataGridViewCellStyle5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -830,13 +830,13 @@ Partial Public Class EitEditorForm
         DataGridViewCellStyle5.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
-        Me.ComponentGrid.RowHeadersDefaultCellStyle = DataGridViewCellStyle5
-        Me.ComponentGrid.RowHeadersVisible = False
-        Me.ComponentGrid.RowTemplate.Height = 20
-        Me.ComponentGrid.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.ComponentGrid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.ComponentGrid.Size = New System.Drawing.Size(834, 157)
-        Me.ComponentGrid.TabIndex = 18
+        Me.dgv_cp.RowHeadersDefaultCellStyle = DataGridViewCellStyle5
+        Me.dgv_cp.RowHeadersVisible = False
+        Me.dgv_cp.RowTemplate.Height = 20
+        Me.dgv_cp.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.dgv_cp.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgv_cp.Size = New System.Drawing.Size(834, 157)
+        Me.dgv_cp.TabIndex = 18
         '
         'id
         '
@@ -872,14 +872,14 @@ Partial Public Class EitEditorForm
         Me.Typ.ReadOnly = True
         Me.Typ.Width = 300
         '
-        'RowNumberColumn
+        'Nr
         '
         DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
-        Me.RowNumberColumn.DefaultCellStyle = DataGridViewCellStyle9
-        Me.RowNumberColumn.HeaderText = "Nr"
-        Me.RowNumberColumn.Name = "Nr"
-        Me.RowNumberColumn.ReadOnly = True
-        Me.RowNumberColumn.Width = 40
+        Me.Nr.DefaultCellStyle = DataGridViewCellStyle9
+        Me.Nr.HeaderText = "Nr"
+        Me.Nr.Name = "Nr"
+        Me.Nr.ReadOnly = True
+        Me.Nr.Width = 40
         '
         'Beschreibung
         '
@@ -907,15 +907,15 @@ Partial Public Class EitEditorForm
         Me.Charset.Name = "Charset"
         Me.Charset.ReadOnly = True
         '
-        'ChannelToolStrip
+        'tmTS
         '
-        Me.ChannelToolStrip.BackColor = System.Drawing.SystemColors.ControlLight
-        Me.ChannelToolStrip.Font = New System.Drawing.Font("Segoe UI", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ChannelToolStrip.Location = New System.Drawing.Point(0, 25)
-        Me.ChannelToolStrip.Name = "tmTS"
-        Me.ChannelToolStrip.Size = New System.Drawing.Size(919, 25)
-        Me.ChannelToolStrip.TabIndex = 28
-        Me.ChannelToolStrip.Text = "tmTS"
+        Me.tmTS.BackColor = System.Drawing.SystemColors.ControlLight
+        Me.tmTS.Font = New System.Drawing.Font("Segoe UI", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.tmTS.Location = New System.Drawing.Point(0, 25)
+        Me.tmTS.Name = "tmTS"
+        Me.tmTS.Size = New System.Drawing.Size(919, 25)
+        Me.tmTS.TabIndex = 28
+        Me.tmTS.Text = "tmTS"
         '
         'gb_EIT
         '
@@ -970,18 +970,18 @@ Partial Public Class EitEditorForm
         Me.l_eit_len.Text = "Größe"
         Me.l_eit_len.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
-        'MainTabControl
+        'tmTC
         '
-        Me.MainTabControl.Controls.Add(Me.tmTPeit)
-        Me.MainTabControl.Controls.Add(Me.tmTPmeta)
-        Me.MainTabControl.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.MainTabControl.ItemSize = New System.Drawing.Size(100, 18)
-        Me.MainTabControl.Location = New System.Drawing.Point(-3, 52)
-        Me.MainTabControl.Name = "tmTC"
-        Me.MainTabControl.SelectedIndex = 0
-        Me.MainTabControl.Size = New System.Drawing.Size(925, 705)
-        Me.MainTabControl.SizeMode = System.Windows.Forms.TabSizeMode.Fixed
-        Me.MainTabControl.TabIndex = 30
+        Me.tmTC.Controls.Add(Me.tmTPeit)
+        Me.tmTC.Controls.Add(Me.tmTPmeta)
+        Me.tmTC.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.tmTC.ItemSize = New System.Drawing.Size(100, 18)
+        Me.tmTC.Location = New System.Drawing.Point(-3, 52)
+        Me.tmTC.Name = "tmTC"
+        Me.tmTC.SelectedIndex = 0
+        Me.tmTC.Size = New System.Drawing.Size(925, 705)
+        Me.tmTC.SizeMode = System.Windows.Forms.TabSizeMode.Fixed
+        Me.tmTC.TabIndex = 30
         '
         'tmTPeit
         '
@@ -1027,7 +1027,7 @@ Partial Public Class EitEditorForm
         '
         Me.gb_parentalevent.Controls.Add(Me.bu_delpd)
         Me.gb_parentalevent.Controls.Add(Me.bu_addpd)
-        Me.gb_parentalevent.Controls.Add(Me.ProductGrid)
+        Me.gb_parentalevent.Controls.Add(Me.dgv_pd)
         Me.gb_parentalevent.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.gb_parentalevent.ForeColor = System.Drawing.SystemColors.ControlDark
         Me.gb_parentalevent.Location = New System.Drawing.Point(721, 360)
@@ -1059,16 +1059,16 @@ Partial Public Class EitEditorForm
         Me.bu_addpd.Text = "+"
         Me.bu_addpd.UseVisualStyleBackColor = True
         '
-        'ProductGrid
+        'dgv_pd
         '
-        Me.ProductGrid.AllowUserToAddRows = False
-        Me.ProductGrid.AllowUserToDeleteRows = False
-        Me.ProductGrid.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.ProductGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.pid, Me.p_lcode, Me.p_fsk})
-        Me.ProductGrid.Location = New System.Drawing.Point(9, 19)
-        Me.ProductGrid.MultiSelect = False
-        Me.ProductGrid.Name = "dgv_pd"
-        Me.ProductGrid.ReadOnly = True
+        Me.dgv_pd.AllowUserToAddRows = False
+        Me.dgv_pd.AllowUserToDeleteRows = False
+        Me.dgv_pd.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.dgv_pd.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.pid, Me.p_lcode, Me.p_fsk})
+        Me.dgv_pd.Location = New System.Drawing.Point(9, 19)
+        Me.dgv_pd.MultiSelect = False
+        Me.dgv_pd.Name = "dgv_pd"
+        Me.dgv_pd.ReadOnly = True
         DataGridViewCellStyle13.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle13.BackColor = System.Drawing.SystemColors.Control
         DataGridViewCellStyle13.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -1076,12 +1076,12 @@ Partial Public Class EitEditorForm
         DataGridViewCellStyle13.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle13.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle13.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
-        Me.ProductGrid.RowHeadersDefaultCellStyle = DataGridViewCellStyle13
-        Me.ProductGrid.RowHeadersVisible = False
-        Me.ProductGrid.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.ProductGrid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.ProductGrid.Size = New System.Drawing.Size(124, 91)
-        Me.ProductGrid.TabIndex = 18
+        Me.dgv_pd.RowHeadersDefaultCellStyle = DataGridViewCellStyle13
+        Me.dgv_pd.RowHeadersVisible = False
+        Me.dgv_pd.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.dgv_pd.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.dgv_pd.Size = New System.Drawing.Size(124, 91)
+        Me.dgv_pd.TabIndex = 18
         '
         'pid
         '
@@ -1208,7 +1208,7 @@ Partial Public Class EitEditorForm
         Me.tmTPmeta.Controls.Add(Me.l_m_scrambled)
         Me.tmTPmeta.Controls.Add(Me.tb_m_packetsize)
         Me.tmTPmeta.Controls.Add(Me.l_m_packetsize)
-        Me.tmTPmeta.Controls.Add(Me.MetaServiceDataTextBox)
+        Me.tmTPmeta.Controls.Add(Me.tb_m_svcdata)
         Me.tmTPmeta.Controls.Add(Me.l_m_servicedata)
         Me.tmTPmeta.Controls.Add(Me.tb_m_filesize)
         Me.tmTPmeta.Controls.Add(Me.l_m_filesize)
@@ -1391,15 +1391,15 @@ Partial Public Class EitEditorForm
         Me.l_m_packetsize.TabIndex = 27
         Me.l_m_packetsize.Text = "Paketgröße"
         '
-        'MetaServiceDataTextBox
+        'tb_m_svcdata
         '
-        Me.MetaServiceDataTextBox.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.MetaServiceDataTextBox.ForeColor = System.Drawing.SystemColors.WindowText
-        Me.MetaServiceDataTextBox.Location = New System.Drawing.Point(183, 317)
-        Me.MetaServiceDataTextBox.MaxLength = 120
-        Me.MetaServiceDataTextBox.Name = "tb_m_svcdata"
-        Me.MetaServiceDataTextBox.Size = New System.Drawing.Size(512, 22)
-        Me.MetaServiceDataTextBox.TabIndex = 9
+        Me.tb_m_svcdata.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.tb_m_svcdata.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.tb_m_svcdata.Location = New System.Drawing.Point(183, 317)
+        Me.tb_m_svcdata.MaxLength = 120
+        Me.tb_m_svcdata.Name = "tb_m_svcdata"
+        Me.tb_m_svcdata.Size = New System.Drawing.Size(512, 22)
+        Me.tb_m_svcdata.TabIndex = 9
         '
         'l_m_servicedata
         '
@@ -1537,8 +1537,8 @@ Partial Public Class EitEditorForm
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(919, 752)
-        Me.Controls.Add(Me.MainTabControl)
-        Me.Controls.Add(Me.ChannelToolStrip)
+        Me.Controls.Add(Me.tmTC)
+        Me.Controls.Add(Me.tmTS)
         Me.Controls.Add(Me.tmMenu)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -1560,15 +1560,15 @@ Partial Public Class EitEditorForm
         Me.TabPage2.ResumeLayout(False)
         CType(Me.dgv_op, System.ComponentModel.ISupportInitialize).EndInit()
         Me.gb_components.ResumeLayout(False)
-        CType(Me.ComponentGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dgv_cp, System.ComponentModel.ISupportInitialize).EndInit()
         Me.gb_EIT.ResumeLayout(False)
         Me.gb_EIT.PerformLayout()
-        Me.MainTabControl.ResumeLayout(False)
+        Me.tmTC.ResumeLayout(False)
         Me.tmTPeit.ResumeLayout(False)
         Me.gb_jpg.ResumeLayout(False)
         CType(Me.pb_picon, System.ComponentModel.ISupportInitialize).EndInit()
         Me.gb_parentalevent.ResumeLayout(False)
-        CType(Me.ProductGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.dgv_pd, System.ComponentModel.ISupportInitialize).EndInit()
         Me.gb_contentevent.ResumeLayout(False)
         Me.gb_contentevent.PerformLayout()
         Me.tmTPmeta.ResumeLayout(False)

@@ -10,7 +10,7 @@ Partial Class EitEditorForm
     Friend WithEvents tmPM_lang_es As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tmPM_lang_cs As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tmEM_ExportXML As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MainTabControl As System.Windows.Forms.TabControl
+    Friend WithEvents tmTC As System.Windows.Forms.TabControl
     Friend WithEvents tmTPeit As System.Windows.Forms.TabPage
     Friend WithEvents tmTPmeta As System.Windows.Forms.TabPage
     Friend WithEvents tb_m_svcref As System.Windows.Forms.TextBox
@@ -29,7 +29,7 @@ Partial Class EitEditorForm
     Friend WithEvents l_m_scrambled As System.Windows.Forms.Label
     Friend WithEvents tb_m_packetsize As System.Windows.Forms.TextBox
     Friend WithEvents l_m_packetsize As System.Windows.Forms.Label
-    Friend WithEvents MetaServiceDataTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents tb_m_svcdata As System.Windows.Forms.TextBox
     Friend WithEvents l_m_servicedata As System.Windows.Forms.Label
     Friend WithEvents dt_m_rectime As System.Windows.Forms.DateTimePicker
     Friend WithEvents bu_m_rectime As System.Windows.Forms.Button

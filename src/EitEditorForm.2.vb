@@ -97,17 +97,17 @@ Partial Public Class EitEditorForm
         dt_m_len.Format = DateTimePickerFormat.Custom
         dt_m_len.CustomFormat = "HH:mm:ss"
 
-        ComponentGrid.ColumnHeadersDefaultCellStyle.Font = _
+        dgv_cp.ColumnHeadersDefaultCellStyle.Font = _
         New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
-        ComponentGrid.DefaultCellStyle.Font = _
+        dgv_cp.DefaultCellStyle.Font = _
         New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
-        ComponentGrid.DefaultCellStyle.ForeColor = Color.DarkSlateGray
+        dgv_cp.DefaultCellStyle.ForeColor = Color.DarkSlateGray
 
-        ProductGrid.ColumnHeadersDefaultCellStyle.Font = _
+        dgv_pd.ColumnHeadersDefaultCellStyle.Font = _
             New Font("Microsoft Sans Serif", 8, FontStyle.Regular)
-        ProductGrid.DefaultCellStyle.Font = _
+        dgv_pd.DefaultCellStyle.Font = _
             New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
-        ProductGrid.DefaultCellStyle.ForeColor = Color.DarkSlateGray
+        dgv_pd.DefaultCellStyle.ForeColor = Color.DarkSlateGray
 
         dgv_op.DefaultCellStyle.ForeColor = Color.DarkSlateGray
     End Sub
@@ -220,7 +220,7 @@ Partial Public Class EitEditorForm
             bmEdit = False
             tb_m_svcref.Text = "" : tb_m_name.Text = "" : tb_m_desc.Text = ""
             dt_m_rectime.Value = Today : tb_m_tags.Text = "" : tb_m_len.Text = ""
-            tb_m_filesize.Text = "" : MetaServiceDataTextBox.Text = ""
+            tb_m_filesize.Text = "" : tb_m_svcdata.Text = ""
             tb_m_packetsize.Text = "" : cb_m_scrambled.Checked = False
             ' Metadata fields are matched by position. If fewer entries are present, the fields
             ' that were cleared just above stay empty.
@@ -252,7 +252,7 @@ Partial Public Class EitEditorForm
                     Case 6
                         tb_m_filesize.Text = .sMeta(iCurChar)
                     Case 7
-                        MetaServiceDataTextBox.Text = .sMeta(iCurChar)
+                        tb_m_svcdata.Text = .sMeta(iCurChar)
                     Case 8
                         tb_m_packetsize.Text = .sMeta(iCurChar)
                     Case 9
@@ -265,7 +265,7 @@ Partial Public Class EitEditorForm
     End Sub
     Private Sub tmFillDGV_CPD(ByVal inr As Integer)
         Dim iCurRow As Integer, iCntCP As Integer = -1
-        ComponentGrid.Rows.Clear()
+        dgv_cp.Rows.Clear()
         bu_delcpd.Enabled = False
         tmEM_ExportCPD.Enabled = False
         With EitFiles(inr)
@@ -276,27 +276,27 @@ Partial Public Class EitEditorForm
                     ' Entries with bAct False are not shown. Column 0 keeps the array index, so
                     ' each grid row still maps to its auCP entry after skipped entries.
                     If .auCP(iCurRow).bAct = True Then
-                        ComponentGrid.Rows.Add()
+                        dgv_cp.Rows.Add()
                         iCntCP = iCntCP + 1
-                        ComponentGrid.Rows(iCntCP).Cells(0).Value = iCurRow
+                        dgv_cp.Rows(iCntCP).Cells(0).Value = iCurRow
                         ' Stream and type bytes are shown as two hex digits, so 5 is shown as
                         ' "05". The component-type text is built from these two strings.
-                        ComponentGrid.Rows(iCntCP).Cells(1).Value = _
+                        dgv_cp.Rows(iCntCP).Cells(1).Value = _
                             IIf(Len(Hex(.auCP(iCurRow).bStream)) < 2, "0", "") & _
                         Hex(.auCP(iCurRow).bStream)
-                        ComponentGrid.Rows(iCntCP).Cells(2).Value = _
+                        dgv_cp.Rows(iCntCP).Cells(2).Value = _
                             IIf(Len(Hex(.auCP(iCurRow).bType)) < 2, "0", "") & _
                         Hex(.auCP(iCurRow).bType)
-                        ComponentGrid.Rows(iCntCP).Cells(3).Value = _
-                            tmConvCompType(ComponentGrid.Rows(iCntCP).Cells(1).Value, _
-                                           ComponentGrid.Rows(iCntCP).Cells(2).Value)
-                        ComponentGrid.Rows(iCntCP).Cells(4).Value = _
+                        dgv_cp.Rows(iCntCP).Cells(3).Value = _
+                            tmConvCompType(dgv_cp.Rows(iCntCP).Cells(1).Value, _
+                                           dgv_cp.Rows(iCntCP).Cells(2).Value)
+                        dgv_cp.Rows(iCntCP).Cells(4).Value = _
                             .auCP(iCurRow).bTag
-                        ComponentGrid.Rows(iCntCP).Cells(5).Value = _
+                        dgv_cp.Rows(iCntCP).Cells(5).Value = _
                                 .auCP(iCurRow).sText
-                        ComponentGrid.Rows(iCntCP).Cells(6).Value = _
+                        dgv_cp.Rows(iCntCP).Cells(6).Value = _
                                 .auCP(iCurRow).sLang
-                        ComponentGrid.Rows(iCntCP).Cells(7).Value = _
+                        dgv_cp.Rows(iCntCP).Cells(7).Value = _
                                 IIf(.auCP(iCurRow).bbCs = True, _
                                      tmGetCharSetText(.auCP(iCurRow).bCs), "")
                         bu_delcpd.Enabled = True
@@ -327,20 +327,20 @@ Partial Public Class EitEditorForm
     End Sub
     Private Sub tmFillDGV_PRD(ByVal inr As Integer)
         Dim iCurRow As Integer, iCntPRD As Integer = -1
-        ProductGrid.Rows.Clear()
+        dgv_pd.Rows.Clear()
         bu_delpd.Enabled = False
         With EitFiles(inr)
             If .iCntPRD >= 0 Then
                 For iCurRow = 0 To .iCntPRD
                     If .auPRD(iCurRow).bAct = True Then
-                        ProductGrid.Rows.Add()
+                        dgv_pd.Rows.Add()
                         iCntPRD = iCntPRD + 1
                         ' Column 0 keeps the auPRD index, so rows still map back after inactive
                         ' entries are skipped.
-                        ProductGrid.Rows(iCntPRD).Cells(0).Value = iCurRow
-                        ProductGrid.Rows(iCntPRD).Cells(1).Value = _
+                        dgv_pd.Rows(iCntPRD).Cells(0).Value = iCurRow
+                        dgv_pd.Rows(iCntPRD).Cells(1).Value = _
                                 .auPRD(iCurRow).slcode
-                        ProductGrid.Rows(iCntPRD).Cells(2).Value = _
+                        dgv_pd.Rows(iCntPRD).Cells(2).Value = _
                                 .auPRD(iCurRow).bFSK
                         bu_delpd.Enabled = True
                     End If

@@ -16,7 +16,7 @@ Partial Class EitEditorForm
     Friend WithEvents cb_cd_kat As ComboBox
     Friend WithEvents tb_cd_user As TextBox
     Friend WithEvents l_cd_user As Label
-    Friend WithEvents ProductGrid As DataGridView
+    Friend WithEvents dgv_pd As DataGridView
     Friend WithEvents bu_delpd As Button
     Friend WithEvents bu_addpd As Button
     Friend WithEvents pid As DataGridViewTextBoxColumn
@@ -27,7 +27,7 @@ Partial Class EitEditorForm
     Friend WithEvents styp As DataGridViewTextBoxColumn
     Friend WithEvents Code As DataGridViewTextBoxColumn
     Friend WithEvents Typ As DataGridViewTextBoxColumn
-    Friend WithEvents RowNumberColumn As DataGridViewTextBoxColumn
+    Friend WithEvents Nr As DataGridViewTextBoxColumn
     Friend WithEvents Beschreibung As DataGridViewTextBoxColumn
     Friend WithEvents Sprache As DataGridViewTextBoxColumn
     Friend WithEvents Charset As DataGridViewTextBoxColumn

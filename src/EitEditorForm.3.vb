@@ -365,7 +365,7 @@ Partial Public Class EitEditorForm
     ''' </summary>
     Private Sub tmGetMaskChgMETA(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles dt_m_len.ValueChanged, tb_m_len.TextChanged,
-                dt_m_rectime.ValueChanged, MetaServiceDataTextBox.TextChanged, tb_m_packetsize.TextChanged, cb_m_scrambled.CheckedChanged,
+                dt_m_rectime.ValueChanged, tb_m_svcdata.TextChanged, tb_m_packetsize.TextChanged, cb_m_scrambled.CheckedChanged,
                 tb_m_filesize.TextChanged, tb_m_tags.TextChanged, tb_m_desc.TextChanged, tb_m_name.TextChanged, tb_m_svcref.TextChanged
         ' Metadata changes are taken only when the file carries metadata and metadata editing is
         ' switched on.
@@ -454,10 +454,10 @@ Partial Public Class EitEditorForm
                             bFieldChanged = True
                         End If
                     Case "tb_m_svcdata"                             '.sMeta(7)
-                        If MetaServiceDataTextBox.Text = .sMeta(7) Then
+                        If tb_m_svcdata.Text = .sMeta(7) Then
                             'no change
                         Else
-                            .sMeta(7) = MetaServiceDataTextBox.Text
+                            .sMeta(7) = tb_m_svcdata.Text
                             bFieldChanged = True
                         End If
                     Case "tb_m_packetsize"                          '.sMeta(8)
@@ -497,7 +497,7 @@ Partial Public Class EitEditorForm
 #Region "GUI Events: miscellaneous"
     Private Sub tmKeyDownEvents(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) _
         Handles tb_ued_lang.KeyDown, tb_ued_title.KeyDown, tb_ued_desc.KeyDown, tb_content_lang.KeyDown, tb_content.KeyDown,
-                tb_m_svcref.KeyDown, tb_m_name.KeyDown, tb_m_desc.KeyDown, tb_m_filesize.KeyDown, tb_m_tags.KeyDown, tb_m_packetsize.KeyDown, MetaServiceDataTextBox.KeyDown, tb_m_len.KeyDown, tb_cd_user.KeyDown
+                tb_m_svcref.KeyDown, tb_m_name.KeyDown, tb_m_desc.KeyDown, tb_m_filesize.KeyDown, tb_m_tags.KeyDown, tb_m_packetsize.KeyDown, tb_m_svcdata.KeyDown, tb_m_len.KeyDown, tb_cd_user.KeyDown
         ' SuppressKeyPress stops the Ctrl+A keystroke from reaching the box after the select-all.
         ' The cast holds because every control this handler is attached to is a TextBox.
         If e.Control And e.KeyCode = Keys.A Then

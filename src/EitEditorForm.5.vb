@@ -85,7 +85,7 @@ Partial Public Class EitEditorForm
 
         '(1) aktuelles Item markieren
         Dim oTSBitem As ToolStripButton
-        For Each oTSBitem In ChannelToolStrip.Items.OfType(Of ToolStripButton)
+        For Each oTSBitem In tmTS.Items.OfType(Of ToolStripButton)
             If oTSBitem Is sender Then
                 oTSBitem.Checked = True
                 oTSBitem.ForeColor = Color.Black
@@ -104,13 +104,13 @@ Partial Public Class EitEditorForm
                 If EitFiles(i).bMeta = True Then
                     ' The meta tab is inserted at position 1 only when just the first page is
                     ' present, which keeps it from being added twice.
-                    If MainTabControl.TabPages.Count = 1 Then MainTabControl.TabPages.Insert(1, tmTPmeta)
+                    If tmTC.TabPages.Count = 1 Then tmTC.TabPages.Insert(1, tmTPmeta)
                 Else
-                    If MainTabControl.SelectedTab Is tmTPmeta Then MainTabControl.SelectedIndex = 0 ' Mono cannot remove the selected page
-                    MainTabControl.TabPages.Remove(tmTPmeta)
+                    If tmTC.SelectedTab Is tmTPmeta Then tmTC.SelectedIndex = 0 ' Mono cannot remove the selected page
+                    tmTC.TabPages.Remove(tmTPmeta)
                 End If
                 ' Restores the tab last used for this file, as recorded by tmTC_Click.
-                MainTabControl.SelectedIndex = EitFiles(i).iTCcur
+                tmTC.SelectedIndex = EitFiles(i).iTCcur
                 tmFillForm(iCurEIT)                                               'Daten füllen
                 Exit Sub
             End If
@@ -118,10 +118,10 @@ Partial Public Class EitEditorForm
     End Sub
 
     'anzeigen, welche Seite im Editorfeld gerade ausgewählt ist
-    Private Sub tmTC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MainTabControl.MouseClick
+    Private Sub tmTC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmTC.MouseClick
         ' Stores the selected page per file so tmTS_Click can return to it when the file is shown
         ' again.
-        If MainTabControl.SelectedIndex <> EitFiles(iCurEIT).iTCcur Then EitFiles(iCurEIT).iTCcur = MainTabControl.SelectedIndex
+        If tmTC.SelectedIndex <> EitFiles(iCurEIT).iTCcur Then EitFiles(iCurEIT).iTCcur = tmTC.SelectedIndex
     End Sub
 
 #End Region
@@ -132,9 +132,9 @@ Partial Public Class EitEditorForm
     Public Sub tmSwitchTC(ByVal bFlag As Boolean)
         If bFlag = True Then
             'Panels
-            If MainTabControl.Visible = False Then MainTabControl.Show()
+            If tmTC.Visible = False Then tmTC.Show()
         Else
-            MainTabControl.Hide()
+            tmTC.Hide()
             ' With no file shown, the title keeps only the version and drops the file name.
             Me.Text = AppVersion
         End If

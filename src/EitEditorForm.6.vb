@@ -104,12 +104,12 @@ Partial Public Class EitEditorForm ' EIT form
         bBusy = False
     End Sub
 
-    Private Sub tmEditCPD_Click(sender As Object, e As DataGridViewCellEventArgs) Handles ComponentGrid.CellDoubleClick ' edit component data (double click)
+    Private Sub tmEditCPD_Click(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_cp.CellDoubleClick ' edit component data (double click)
         ' Nothing is done when no row is selected.
-        If ComponentGrid.SelectedRows.Count = 0 Then Exit Sub
+        If dgv_cp.SelectedRows.Count = 0 Then Exit Sub
         ' Cells(0) of the row holds the array index into auCP, so it is passed straight through as
         ' icnr.
-        tmAddEditCPD(iCurEIT, ComponentGrid.SelectedRows(0).Cells(0).Value)
+        tmAddEditCPD(iCurEIT, dgv_cp.SelectedRows(0).Cells(0).Value)
     End Sub
 
     Private Sub tmDelCPD_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bu_delcpd.Click ' delete component
@@ -134,7 +134,7 @@ Partial Public Class EitEditorForm ' EIT form
                 .bEITChg = True
                 ' Deletion only clears bAct and keeps the slot, so grid indices (Cells(0)) stay
                 ' valid for later edits. The export skips inactive entries.
-                .auCP(ComponentGrid.SelectedRows(0).Cells(0).Value).bAct = False ' mark as inactive
+                .auCP(dgv_cp.SelectedRows(0).Cells(0).Value).bAct = False ' mark as inactive
 
                 If .sStatus <> "changed" Then tmSetToolStripButton("addsuffix", EitFiles(iCurEIT).sFNshort, "")
                 .sStatus = "changed"
@@ -233,9 +233,9 @@ Partial Public Class EitEditorForm ' EIT form
         bBusy = False ' clear flag
     End Sub
 
-    Private Sub tmEditPRD_Click(sender As Object, e As DataGridViewCellEventArgs) Handles ProductGrid.CellDoubleClick ' parental rating edit
-        If ProductGrid.SelectedRows.Count = 0 Then Exit Sub
-        tmAddEditPRD(iCurEIT, ProductGrid.SelectedRows(0).Cells(0).Value)
+    Private Sub tmEditPRD_Click(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_pd.CellDoubleClick ' parental rating edit
+        If dgv_pd.SelectedRows.Count = 0 Then Exit Sub
+        tmAddEditPRD(iCurEIT, dgv_pd.SelectedRows(0).Cells(0).Value)
     End Sub
 
     Private Sub tmDelPD_Click(sender As Object, e As EventArgs) Handles bu_delpd.Click ' delete parental rating
@@ -257,7 +257,7 @@ Partial Public Class EitEditorForm ' EIT form
         If iRes = MsgBoxResult.Yes Then ' delete descriptor
             With EitFiles(iCurEIT)
                 .bEITChg = True
-                .auPRD(ProductGrid.SelectedRows(0).Cells(0).Value).bAct = False
+                .auPRD(dgv_pd.SelectedRows(0).Cells(0).Value).bAct = False
 
                 If .sStatus <> "changed" Then tmSetToolStripButton("addsuffix", EitFiles(iCurEIT).sFNshort, "")
                 .sStatus = "changed"

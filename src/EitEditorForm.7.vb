@@ -190,7 +190,7 @@ Partial Public Class EitEditorForm
         tmLoadFileMeta(iCurEIT, sfn)          'und mit daten aus metadaten bestuecken
         ' This must come before the field assignments below, which write into the entry this click
         ' selects.
-        tmTS_Click(ChannelToolStrip.Items(ChannelToolStrip.Items.Count - 1), Nothing)
+        tmTS_Click(tmTS.Items(tmTS.Items.Count - 1), Nothing)
         ' Recording time and length from the metadata become start time and duration of the new
         ' event.
         dt_starttime.Value = dt_m_rectime.Value

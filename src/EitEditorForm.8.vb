@@ -132,18 +132,18 @@ Partial Public Class EitEditorForm
                         ' Grid columns are addressed by index starting at 1, so column 0 keeps its
                         ' designer header. Reordering or inserting columns moves these titles onto
                         ' the wrong columns.
-                        ProductGrid.Columns(1).HeaderText = "Ländercode"
-                        ProductGrid.Columns(2).HeaderText = "FSK"
+                        dgv_pd.Columns(1).HeaderText = "Ländercode"
+                        dgv_pd.Columns(2).HeaderText = "FSK"
 
-                        ' ComponentGrid must have at least eight columns. Index 7 is the last one
+                        ' dgv_cp must have at least eight columns. Index 7 is the last one
                         ' retitled here.
-                        ComponentGrid.Columns(1).HeaderText = "Stream"
-                        ComponentGrid.Columns(2).HeaderText = "Code"
-                        ComponentGrid.Columns(3).HeaderText = "Typ"
-                        ComponentGrid.Columns(4).HeaderText = "Nr."
-                        ComponentGrid.Columns(5).HeaderText = "Beschreibung"
-                        ComponentGrid.Columns(6).HeaderText = "Sprache"
-                        ComponentGrid.Columns(7).HeaderText = "Charset"
+                        dgv_cp.Columns(1).HeaderText = "Stream"
+                        dgv_cp.Columns(2).HeaderText = "Code"
+                        dgv_cp.Columns(3).HeaderText = "Typ"
+                        dgv_cp.Columns(4).HeaderText = "Nr."
+                        dgv_cp.Columns(5).HeaderText = "Beschreibung"
+                        dgv_cp.Columns(6).HeaderText = "Sprache"
+                        dgv_cp.Columns(7).HeaderText = "Charset"
 
                         ' The stream numbers in this hint are the same in every language; only the
                         ' audio and subtitle wording changes. The dialogs frm_editCPD, frm_editEID
@@ -239,16 +239,16 @@ Partial Public Class EitEditorForm
                         l_cgenre.Text = "Género(s)"
                         l_cd_user.Text = "Usuario"
 
-                        ProductGrid.Columns(1).HeaderText = "Cód.d.País"
-                        ProductGrid.Columns(2).HeaderText = "Edad"
+                        dgv_pd.Columns(1).HeaderText = "Cód.d.País"
+                        dgv_pd.Columns(2).HeaderText = "Edad"
 
-                        ComponentGrid.Columns(1).HeaderText = "Stream"
-                        ComponentGrid.Columns(2).HeaderText = "Código"
-                        ComponentGrid.Columns(3).HeaderText = "Tipo"
-                        ComponentGrid.Columns(4).HeaderText = "Nº"
-                        ComponentGrid.Columns(5).HeaderText = "Descripción"
-                        ComponentGrid.Columns(6).HeaderText = "Idioma"
-                        ComponentGrid.Columns(7).HeaderText = "Fuente"
+                        dgv_cp.Columns(1).HeaderText = "Stream"
+                        dgv_cp.Columns(2).HeaderText = "Código"
+                        dgv_cp.Columns(3).HeaderText = "Tipo"
+                        dgv_cp.Columns(4).HeaderText = "Nº"
+                        dgv_cp.Columns(5).HeaderText = "Descripción"
+                        dgv_cp.Columns(6).HeaderText = "Idioma"
+                        dgv_cp.Columns(7).HeaderText = "Fuente"
 
                         frm_editCPD.l_str_desc.Text = "1, 5 = Video   /   2, 3, 4, 6, 7 = Audio/ST"
                         frm_editCPD.l_stream.Text = "Stream"
@@ -340,16 +340,16 @@ Partial Public Class EitEditorForm
                         l_cgenre.Text = "Styl"
                         l_cd_user.Text = "Uživatel"
 
-                        ProductGrid.Columns(1).HeaderText = "Kód.Země"
-                        ProductGrid.Columns(2).HeaderText = "Věku"
+                        dgv_pd.Columns(1).HeaderText = "Kód.Země"
+                        dgv_pd.Columns(2).HeaderText = "Věku"
 
-                        ComponentGrid.Columns(1).HeaderText = "Stream"
-                        ComponentGrid.Columns(2).HeaderText = "Code"
-                        ComponentGrid.Columns(3).HeaderText = "Type"
-                        ComponentGrid.Columns(4).HeaderText = "No."
-                        ComponentGrid.Columns(5).HeaderText = "Popis"
-                        ComponentGrid.Columns(6).HeaderText = "Jazyk"
-                        ComponentGrid.Columns(7).HeaderText = "Charset"
+                        dgv_cp.Columns(1).HeaderText = "Stream"
+                        dgv_cp.Columns(2).HeaderText = "Code"
+                        dgv_cp.Columns(3).HeaderText = "Type"
+                        dgv_cp.Columns(4).HeaderText = "No."
+                        dgv_cp.Columns(5).HeaderText = "Popis"
+                        dgv_cp.Columns(6).HeaderText = "Jazyk"
+                        dgv_cp.Columns(7).HeaderText = "Charset"
 
                         frm_editCPD.l_str_desc.Text = "1, 5 = Video   /   2, 3, 4, 6, 7 = Audio/Podtitul"
                         frm_editCPD.l_stream.Text = "Stream"
@@ -443,16 +443,16 @@ Partial Public Class EitEditorForm
                         l_cgenre.Text = "Genre(s)"
                         l_cd_user.Text = "User"
 
-                        ProductGrid.Columns(1).HeaderText = "Country.Code"
-                        ProductGrid.Columns(2).HeaderText = "Rated"
+                        dgv_pd.Columns(1).HeaderText = "Country.Code"
+                        dgv_pd.Columns(2).HeaderText = "Rated"
 
-                        ComponentGrid.Columns(1).HeaderText = "Stream"
-                        ComponentGrid.Columns(2).HeaderText = "Code"
-                        ComponentGrid.Columns(3).HeaderText = "Type"
-                        ComponentGrid.Columns(4).HeaderText = "No."
-                        ComponentGrid.Columns(5).HeaderText = "Description"
-                        ComponentGrid.Columns(6).HeaderText = "Lang"
-                        ComponentGrid.Columns(7).HeaderText = "Charset"
+                        dgv_cp.Columns(1).HeaderText = "Stream"
+                        dgv_cp.Columns(2).HeaderText = "Code"
+                        dgv_cp.Columns(3).HeaderText = "Type"
+                        dgv_cp.Columns(4).HeaderText = "No."
+                        dgv_cp.Columns(5).HeaderText = "Description"
+                        dgv_cp.Columns(6).HeaderText = "Lang"
+                        dgv_cp.Columns(7).HeaderText = "Charset"
 
                         frm_editCPD.l_str_desc.Text = "1, 5 = Video   /   2, 3, 4, 6, 7 = Audio/ST"
                         frm_editCPD.l_stream.Text = "Stream"

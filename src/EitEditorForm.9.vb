@@ -41,14 +41,14 @@ Partial Public Class EitEditorForm
         Dim tmTSB As New ToolStripButton(EitFiles(inr).sFNshort, Nothing, AddressOf tmTS_Click, EitFiles(iCurEIT).sFNshort)
 
         AddHandler tmTSB.MouseDown, AddressOf tmTSButton_MouseClick
-        Me.ChannelToolStrip.Items.Add(tmTSB)
+        Me.tmTS.Items.Add(tmTSB)
         ' This raises the click handler at once, as if the new tab had been picked.
         tmTSB.PerformClick()
     End Sub
 
     Private Sub tmSetToolStripButton(ByVal sAct As String, ByVal sName As String, Optional ByVal sValue As String = "")
         ' Only the first button with a matching name is acted on.
-        For Each tmTSB As ToolStripButton In ChannelToolStrip.Items.OfType(Of ToolStripButton)
+        For Each tmTSB As ToolStripButton In tmTS.Items.OfType(Of ToolStripButton)
             If tmTSB.Name = sName Then
                 With tmTSB
                     Select Case sAct

@@ -32,9 +32,9 @@ Partial Class EitEditorForm
     Friend WithEvents l_c_cs As Label
     Friend WithEvents l_clang As Label
     Friend WithEvents gb_components As GroupBox
-    Friend WithEvents ChannelToolStrip As ToolStrip
+    Friend WithEvents tmTS As ToolStrip
     Friend WithEvents tmFM_close As ToolStripMenuItem
-    Friend WithEvents ComponentGrid As DataGridView
+    Friend WithEvents dgv_cp As DataGridView
     Friend WithEvents tb_ued_cs_desc As TextBox
     Friend WithEvents tb_ued_cs_title As TextBox
     Friend WithEvents tb_cs_content As TextBox

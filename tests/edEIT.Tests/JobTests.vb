@@ -9,7 +9,7 @@ Public Class JobTests
     End Function
 
     Private Shared Function Buttons(f As EitEditorForm) As String()
-        Return C(Of ToolStrip)(f, "ChannelToolStrip").Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray
+        Return C(Of ToolStrip)(f, "tmTS").Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray
     End Function
 
     ''' <summary>Fills a dialog's fields (name, value, ...) and presses its button.</summary>
@@ -28,7 +28,7 @@ Public Class JobTests
                  Dim f As EitEditorForm = Main()
                  Assert.Equal(f.AppVersion, f.Text)
                  Assert.True(f.Visible)
-                 Assert.False(C(Of TabControl)(f, "MainTabControl").Visible)
+                 Assert.False(C(Of TabControl)(f, "tmTC").Visible)
                  Assert.Empty(Buttons(f))
                  Assert.Equal({"EN", "OVERRIDE", "5", "MANUAL"},
                               {"Language", "CPDImportType", "DefaultCharSet", "MetaUpdateType"}.Select(Function(k) Setting(k)).ToArray)
@@ -66,11 +66,11 @@ Public Class JobTests
                  Assert.Equal("01:30:00", C(Of DateTimePicker)(f, "dt_duration").Value.ToString("HH:mm:ss"))
                  Dim op = C(Of DataGridView)(f, "dgv_op")
                  Assert.Equal({"Regie", "Hans Müller"}, {op.Rows(0).Cells(0).Value, op.Rows(0).Cells(1).Value})
-                 Dim cp = C(Of DataGridView)(f, "ComponentGrid")
+                 Dim cp = C(Of DataGridView)(f, "dgv_cp")
                  Assert.Equal({"Video", "Stereo"}, {cp.Rows(0).Cells(5).Value, cp.Rows(1).Cells(5).Value})
-                 Dim pr = C(Of DataGridView)(f, "ProductGrid")
+                 Dim pr = C(Of DataGridView)(f, "dgv_pd")
                  Assert.Equal({"DEU", "12"}, {CStr(pr.Rows(0).Cells(1).Value), CStr(pr.Rows(0).Cells(2).Value)})
-                 Assert.Equal(2, C(Of TabControl)(f, "MainTabControl").TabPages.Count)
+                 Assert.Equal(2, C(Of TabControl)(f, "tmTC").TabPages.Count)
                  Assert.Equal("1:0:19:283D:3FB:1:C00000:0:0:0:", Txt(f, "tb_m_svcref").Text)
                  Assert.Same(Cur(f).oPicon, C(Of PictureBox)(f, "pb_picon").Image)
                  Assert.NotNull(Cur(f).oPicon)
@@ -126,7 +126,7 @@ Public Class JobTests
                  Click(f, "tmFM_new")
                  Assert.Equal({"Unnamed-1.eit", "Unbenannt-2.eit"}, Buttons(f))
                  Assert.Equal("Unbenannt-2.eit", Cur(f).sFileName)
-                 Assert.True(C(Of TabControl)(f, "MainTabControl").Visible)
+                 Assert.True(C(Of TabControl)(f, "tmTC").Visible)
                  Assert.Equal(CStr(Cur(f).bID(0) * 256 + Cur(f).bID(1)), Txt(f, "tb_eventid").Text)
              End Sub)
     End Sub
@@ -226,7 +226,7 @@ Public Class JobTests
         OnUi(Sub()
                  Dim f As EitEditorForm = Main()
                  f.tmOpenFile(WriteShow())
-                 Dim g = C(Of DataGridView)(f, "ProductGrid")
+                 Dim g = C(Of DataGridView)(f, "dgv_pd")
                  Dim m As Modal = New Modal().Dlg("frm_editPRD", Submit("fp_bu_ok", "fp_tb_lcode", "GBR", "fp_tb_fsk", "")).Box(DialogResult.OK) _
                      .Dlg("frm_editPRD", Submit("fp_bu_ok", "fp_tb_fsk", "300")).Box(DialogResult.OK) _
                      .Dlg("frm_editPRD", Submit("fp_bu_ok", "fp_tb_fsk", "15"))
@@ -261,7 +261,7 @@ Public Class JobTests
                      .Dlg("frm_editCPD", Submit("fc_bu_ok", "fc_cb_str", "2", "fc_tb_tag", "")).Box(DialogResult.OK) _
                      .Dlg("frm_editCPD", Submit("fc_bu_ok", "fc_tb_tag", "5"))
                  Click(f, "bu_addcpd")
-                 Dim g = C(Of DataGridView)(f, "ComponentGrid")
+                 Dim g = C(Of DataGridView)(f, "dgv_cp")
                  Assert.Equal({"02", "03", "MPEG-1 L2 Audio, stereo", "5", "Stereo", "deu", "ISO/IEC 8859-9"},
                               Enumerable.Range(1, 7).Select(Function(i) CStr(g.Rows(2).Cells(i).Value)).ToArray)
                  g.Rows(2).Selected = True
@@ -279,7 +279,7 @@ Public Class JobTests
                  Cl(f, "tmSaveFileEIT", saved)
                  Dim f2 As EitEditorForm = Restart()
                  f2.tmOpenFile(saved)
-                 Assert.Equal({"Stereo", "Dolby"}, C(Of DataGridView)(f2, "ComponentGrid").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(5).Value)).ToArray)
+                 Assert.Equal({"Stereo", "Dolby"}, C(Of DataGridView)(f2, "dgv_cp").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(5).Value)).ToArray)
              End Sub)
     End Sub
 
@@ -314,7 +314,7 @@ Public Class JobTests
                  Dim longText As String = String.Concat(Enumerable.Range(0, 80).Select(Function(i) "Zeile " & i & " über "))
                  Txt(f, "tb_ued_title").Text = "Neuer Titel"
                  Txt(f, "tb_content").Text = longText
-                 C(Of TabControl)(f, "MainTabControl").SelectedIndex = 1
+                 C(Of TabControl)(f, "tmTC").SelectedIndex = 1
                  Txt(f, "tb_m_tags").Text = "tag"
                  Click(f, "tmFM_save")
                  Assert.Equal({"show.eit"}, Buttons(f))
@@ -322,7 +322,7 @@ Public Class JobTests
                  Dim f2 As EitEditorForm = Restart()
                  f2.tmOpenFile(eitFile)
                  Assert.Equal({"Neuer Titel", "Eine Beschreibung", longText}, {Txt(f2, "tb_ued_title").Text, Txt(f2, "tb_ued_desc").Text, Txt(f2, "tb_content").Text})
-                 Assert.Equal(2, C(Of DataGridView)(f2, "ComponentGrid").Rows.Count)
+                 Assert.Equal(2, C(Of DataGridView)(f2, "dgv_cp").Rows.Count)
                  Click(f2, "tmFM_new")
                  Dim m As Modal = New Modal().File(Nothing)
                  Click(f2, "tmFM_save")
@@ -348,7 +348,7 @@ Public Class JobTests
                  Assert.Equal(File.ReadAllBytes(eitFile).Length, saved.Length)
                  Assert.Equal(ShowMeta, File.ReadAllLines(Path.ChangeExtension(copy, ".ts.meta")))
                  ' Save of the upper-case name writes the changed .ts.meta beside it, not over it.
-                 C(Of TabControl)(f, "MainTabControl").SelectedIndex = 1
+                 C(Of TabControl)(f, "tmTC").SelectedIndex = 1
                  Txt(f, "tb_m_tags").Text = "tag"
                  Click(f, "tmFM_save")
                  Assert.Equal(saved, File.ReadAllBytes(copy))
@@ -369,7 +369,7 @@ Public Class JobTests
                  File.Copy(eitFile, other)
                  f.tmOpenFile(other)
                  f.tmOpenFile(eitFile)
-                 Raise(C(Of ToolStrip)(f, "ChannelToolStrip").Items(0), "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 1, 1, 0))
+                 Raise(C(Of ToolStrip)(f, "tmTS").Items(0), "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 1, 1, 0))
                  Assert.Equal({"show.eit"}, Buttons(f))
                  Assert.Equal(eitFile, Cur(f).sFileName)
                  Txt(f, "tb_ued_title").Text = "Neu"
@@ -379,7 +379,7 @@ Public Class JobTests
                  m.Box(DialogResult.No)
                  Click(f, "tmFM_close")
                  Assert.Empty(Buttons(f))
-                 Assert.False(C(Of TabControl)(f, "MainTabControl").Visible)
+                 Assert.False(C(Of TabControl)(f, "tmTC").Visible)
                  Assert.Equal(ShowEit, File.ReadAllBytes(eitFile))
                  Assert.Contains("unsaved changes", m.Seen(0))
                  ' Yes, then a cancelled Save As, keeps an unnamed file open with its edits.
@@ -400,11 +400,11 @@ Public Class JobTests
                  Dim other As String = Path.Combine(TempDir, "other.eit")
                  File.WriteAllBytes(other, Eit(New Date(2026, 1, 1), TimeSpan.Zero, ShortEvent("eng", B("Other"), B(""))))
                  f.tmOpenFile(eitFile)
-                 Dim tabs = C(Of TabControl)(f, "MainTabControl")
+                 Dim tabs = C(Of TabControl)(f, "tmTC")
                  tabs.SelectedIndex = 1
                  Raise(tabs, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
                  f.tmOpenFile(other)
-                 Dim strip = C(Of ToolStrip)(f, "ChannelToolStrip")
+                 Dim strip = C(Of ToolStrip)(f, "tmTS")
                  Assert.Equal("Other", Txt(f, "tb_ued_title").Text)
                  Assert.Equal(1, tabs.TabCount)
                  strip.Items(0).PerformClick()
@@ -452,9 +452,9 @@ Public Class JobTests
                  Dim f As EitEditorForm = Main()
                  Dim eitFile As String = WriteShow(ShowMeta)
                  f.tmOpenFile(eitFile)
-                 C(Of TabControl)(f, "MainTabControl").SelectedIndex = 1
+                 C(Of TabControl)(f, "tmTC").SelectedIndex = 1
                  Txt(f, "tb_m_tags").Text = "tag"
-                 Txt(f, "MetaServiceDataTextBox").Text = "f:1"
+                 Txt(f, "tb_m_svcdata").Text = "f:1"
                  C(Of CheckBox)(f, "cb_m_scrambled").Checked = True
                  Txt(f, "tb_ued_title").Text = "Neu"
                  Click(f, "bu_m_name")
@@ -514,7 +514,7 @@ Public Class JobTests
         OnUi(Sub()
                  Dim f As EitEditorForm = Main()
                  f.tmOpenFile(WriteShow())
-                 Dim g = C(Of DataGridView)(f, "ComponentGrid")
+                 Dim g = C(Of DataGridView)(f, "dgv_cp")
                  Dim m As Modal = New Modal().File(Ecd("Stream=""2"" Type=""03"" Tag=""2"" Text=""Neu"" Language=""eng""", "Stream=""9"" Type=""03"" Tag=""3"""))
                  m.Box(DialogResult.Yes)
                  Click(f, "tmEM_ImportCPD")

@@ -241,7 +241,7 @@ Public Class RuleTests
                  Assert.True(m.Done)
                  Assert.Contains("Defect CPD row(s): No. 1, No. 3, No. 4", m.Seen(0))
                  Assert.Contains("(4)", m.Seen(0))
-                 Dim g = C(Of DataGridView)(f, "ComponentGrid")
+                 Dim g = C(Of DataGridView)(f, "dgv_cp")
                  Assert.Equal({"B", "E", "F", "G"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(5).Value)).ToArray)
                  Assert.Equal({"H264/AVC, HD, 16:9, 25Hz", "HE-AAC v2 Audio, receiver-mix, for the visually impaired", "HE-AAC v2 Audio, broadcast-mix, for the visually impaired"},
                               {1, 2, 3}.Select(Function(i) CStr(g.Rows(i).Cells(3).Value)).ToArray)
@@ -264,7 +264,7 @@ Public Class RuleTests
                  Assert.False(C(Of CheckBox)(f, "cb_m_scrambled").Checked)
                  Assert.Equal(New Date(2025, 12, 15, 20, 15, 0, DateTimeKind.Utc).ToLocalTime, C(Of DateTimePicker)(f, "dt_m_rectime").Value)
                  Assert.Equal("01:30:00", C(Of DateTimePicker)(f, "dt_m_len").Value.ToString("HH:mm:ss"))
-                 C(Of TabControl)(f, "MainTabControl").SelectedIndex = 1
+                 C(Of TabControl)(f, "tmTC").SelectedIndex = 1
                  C(Of DateTimePicker)(f, "dt_m_rectime").Value = New Date(1970, 1, 2, 0, 0, 0, DateTimeKind.Utc).ToLocalTime
                  C(Of DateTimePicker)(f, "dt_m_len").Value = Today.AddMinutes(1)
                  Txt(f, "tb_m_packetsize").Text = ""
