@@ -248,10 +248,10 @@ Partial Public Class EitEditorForm
         Dim sTF, sTF2 As String
         Dim aeBuf() As Byte
         Dim aeItmBuf() As Byte
-        Dim aedLithe() As String
-        Dim tauFormat() As uOPType
+        Dim asItems() As String
+        Dim tauItems() As uOPType
         Dim iCount As Int32
-        Dim ilextagsave, iFirstSaveIp, iSaveLenIp As Integer
+        Dim ilextagsave, iLastDesc, iSaveLenIp As Integer
         Dim lOPitem As Integer
         Dim ilenOPItms As Integer
         Dim ipItemLen As Int32
@@ -276,27 +276,27 @@ Partial Public Class EitEditorForm
         iSaveLenIp = -1
         ilextagsave = 0
         ' Index -1 gives an empty array; iSaveLenIp stays -1 while there are no item chunks.
-        ReDim tauFormat(iSaveLenIp)
+        ReDim tauItems(iSaveLenIp)
         If uEIT.sOPItms <> "" Then
             ' Decoded items each end with vbCrLf, so Split leaves an empty last element, which the
             ' loop below skips. Text with no vbCrLf yields no items.
-            aedLithe = Split(uEIT.sOPItms, vbCrLf)
-            If UBound(aedLithe) > 0 Then
+            asItems = Split(uEIT.sOPItms, vbCrLf)
+            If UBound(asItems) > 0 Then
                 iSaveLenIp = 0
-                ReDim tauFormat(iSaveLenIp)
-                ReDim tauFormat(iSaveLenIp).bOP(0)
-                For iCount = 0 To UBound(aedLithe) - 1
+                ReDim tauItems(iSaveLenIp)
+                ReDim tauItems(iSaveLenIp).bOP(0)
+                For iCount = 0 To UBound(asItems) - 1
                     If uEIT.bbEEDCS Then
-                        aeItmBuf = tmConvToCS(uEIT.bEEDCS, aedLithe(iCount))
+                        aeItmBuf = tmConvToCS(uEIT.bEEDCS, asItems(iCount))
                     Else
-                        aeItmBuf = System.Text.Encoding.Default.GetBytes(aedLithe(iCount))
+                        aeItmBuf = System.Text.Encoding.Default.GetBytes(asItems(iCount))
                     End If
                     ' Length byte, optional charset byte, then the item text.
                     ipItemLen = 1 + CInt(IIf(uEIT.bbEEDCS, 1, 0)) + aeItmBuf.Length
 
                     If ilextagsave + ipItemLen > iMaxSplit Then
                         iSaveLenIp += 1
-                        ReDim Preserve tauFormat(iSaveLenIp)
+                        ReDim Preserve tauItems(iSaveLenIp)
                         ilextagsave = ipItemLen
                         lOPitem = 0
                     Else
@@ -304,26 +304,26 @@ Partial Public Class EitEditorForm
                         ilextagsave += ipItemLen
 
                     End If
-                    ReDim Preserve tauFormat(iSaveLenIp).bOP(ilextagsave - 1)
+                    ReDim Preserve tauItems(iSaveLenIp).bOP(ilextagsave - 1)
                     ' The stored length leaves out the length byte itself. For example, "Cast"
                     ' without a charset takes 5 bytes and stores 4.
-                    tauFormat(iSaveLenIp).bOP(lOPitem) = ipItemLen - 1
+                    tauItems(iSaveLenIp).bOP(lOPitem) = ipItemLen - 1
                     lOPitem += 1
 
                     If uEIT.bbEEDCS Then
                         ' I have a CS
-                        tauFormat(iSaveLenIp).bOP(lOPitem) = uEIT.bEEDCS
+                        tauItems(iSaveLenIp).bOP(lOPitem) = uEIT.bEEDCS
                         lOPitem += 1
                     End If
                     For i2 = 0 To UBound(aeItmBuf)
-                        tauFormat(iSaveLenIp).bOP(lOPitem) = aeItmBuf(i2)
+                        tauItems(iSaveLenIp).bOP(lOPitem) = aeItmBuf(i2)
 
                         lOPitem += 1
                     Next i2
                 Next iCount
                 ilextagsave = 0
                 For iCount = 0 To iSaveLenIp
-                    ilextagsave += tauFormat(iCount).bOP.Length
+                    ilextagsave += tauItems(iCount).bOP.Length
                 Next iCount
             End If
         End If
@@ -334,14 +334,14 @@ Partial Public Class EitEditorForm
         ' Number of the last descriptor: 600 bytes with a limit of 249 give 599 \ 249 = 2, so
         ' descriptors 0, 1 and 2 are written; 249 bytes fill descriptor 0 alone. Each item chunk
         ' needs a descriptor of its own, even when the text is too short to fill them.
-        iFirstSaveIp = Math.Max((ilenOPItms - 1) \ iMaxSplit, iSaveLenIp)
+        iLastDesc = Math.Max((ilenOPItms - 1) \ iMaxSplit, iSaveLenIp)
 
         lOPitem = 0
-        For iSave = 0 To iFirstSaveIp
+        For iSave = 0 To iLastDesc
             ipItemLen = 0
             If iSaveLenIp > -1 And iSave <= iSaveLenIp Then
                 ' a difficulty
-                ipItemLen = tauFormat(iSave).bOP.Length
+                ipItemLen = tauItems(iSave).bOP.Length
             End If
 
 
@@ -350,7 +350,7 @@ Partial Public Class EitEditorForm
             i2 = ipt
             If iSave <= iSaveLenIp Then
                 ' Text bytes in this descriptor are what remains of ipt after its item chunk.
-                i2 = i2 - tauFormat(iSave).bOP.Length
+                i2 = i2 - tauItems(iSave).bOP.Length
             End If
             iEvLen = CInt(IIf(uEIT.bbEEDCS And i2 > 0, 1, 0)) + ipt
 
@@ -368,7 +368,7 @@ Partial Public Class EitEditorForm
             sTF = Convert.ToString(iSave, 2)
 
             sTF = Strings.Left("0000", 4 - Len(sTF)) & sTF
-            sTF2 = Convert.ToString(iFirstSaveIp, 2)
+            sTF2 = Convert.ToString(iLastDesc, 2)
             sTF2 = Strings.Left("0000", 4 - Len(sTF2)) & sTF2
 
             ' The descriptor number goes in the high nibble and the last number in the low nibble.
@@ -384,10 +384,10 @@ Partial Public Class EitEditorForm
             Next iCount
             ' Descriptors past the last item chunk get an item length of 0.
             If iSaveLenIp > -1 And iSave <= iSaveLenIp Then
-                abEIT(i1) = tauFormat(iSave).bOP.Length()
+                abEIT(i1) = tauItems(iSave).bOP.Length()
                 i1 += 1
-                For iCount = 0 To UBound(tauFormat(iSave).bOP)
-                    abEIT(i1) = tauFormat(iSave).bOP(iCount)
+                For iCount = 0 To UBound(tauItems(iSave).bOP)
+                    abEIT(i1) = tauItems(iSave).bOP(iCount)
                     i1 += 1
                 Next iCount
             Else

@@ -48,7 +48,7 @@ Partial Public Class EitEditorForm
         sLang = tmGetSetRegistry("Language", "")
         Call tmSetPreferences("Language")
 
-        CpdImportArticle = tmGetSetRegistry("CPDImportType", "")
+        sCPDImportType = tmGetSetRegistry("CPDImportType", "")
         Call tmSetPreferences("CPDImportType")
 
         bEITCS = tmGetSetRegistry("DefaultCharSet", "")
@@ -113,7 +113,7 @@ Partial Public Class EitEditorForm
     End Sub
 
     Private Sub tmFillForm(ByVal inr As Integer)
-        Dim iCurChar As Integer
+        Dim iMeta As Integer
         ' bfEdit stays False while the controls are filled, so the change handlers return early
         ' instead of treating loaded values as edits.
         bfEdit = False
@@ -224,24 +224,24 @@ Partial Public Class EitEditorForm
             tb_m_packetsize.Text = "" : cb_m_scrambled.Checked = False
             ' Metadata fields are matched by position. If fewer entries are present, the fields
             ' that were cleared just above stay empty.
-            For iCurChar = 0 To UBound(.sMeta)
-                Select Case iCurChar
+            For iMeta = 0 To UBound(.sMeta)
+                Select Case iMeta
                     Case 0
-                        tb_m_svcref.Text = .sMeta(iCurChar)
+                        tb_m_svcref.Text = .sMeta(iMeta)
                     Case 1
-                        tb_m_name.Text = .sMeta(iCurChar)
+                        tb_m_name.Text = .sMeta(iMeta)
                     Case 2
-                        tb_m_desc.Text = .sMeta(iCurChar)
+                        tb_m_desc.Text = .sMeta(iMeta)
                     Case 3
                         ' The stored record time is seconds since 1970-01-01. The base date has no
                         ' kind, so ToLocalTime treats it as UTC and the picker shows local time.
-                        dt_m_rectime.Value = DateAdd("s", CLng(.sMeta(iCurChar)), _
+                        dt_m_rectime.Value = DateAdd("s", CLng(.sMeta(iMeta)), _
                             New DateTime(1970, 1, 1)).ToLocalTime
                     Case 4
-                        tb_m_tags.Text = .sMeta(iCurChar)
+                        tb_m_tags.Text = .sMeta(iMeta)
                     Case 5
-                        tb_m_len.Text = .sMeta(iCurChar)
-                        If .sMeta(iCurChar) = "" Then
+                        tb_m_len.Text = .sMeta(iMeta)
+                        If .sMeta(iMeta) = "" Then
                         Else
                             ' The stored length is in 90 kHz clock ticks, so dividing by 90000
                             ' gives seconds. For example, 270000000 ticks is 3000 seconds, shown
@@ -250,13 +250,13 @@ Partial Public Class EitEditorForm
                             dt_m_len.Value = DateAdd("s", CInt(CLng(tb_m_len.Text) / 90000), Today)
                         End If
                     Case 6
-                        tb_m_filesize.Text = .sMeta(iCurChar)
+                        tb_m_filesize.Text = .sMeta(iMeta)
                     Case 7
-                        tb_m_svcdata.Text = .sMeta(iCurChar)
+                        tb_m_svcdata.Text = .sMeta(iMeta)
                     Case 8
-                        tb_m_packetsize.Text = .sMeta(iCurChar)
+                        tb_m_packetsize.Text = .sMeta(iMeta)
                     Case 9
-                        If .sMeta(iCurChar) = "1" Then cb_m_scrambled.Checked = True
+                        If .sMeta(iMeta) = "1" Then cb_m_scrambled.Checked = True
                 End Select
             Next
             bmEdit = True
@@ -434,18 +434,18 @@ Partial Public Class EitEditorForm
                 IIf(Len(Hex(.bID(0))) < 2, "0", "") & Hex(.bID(0)) & _
                 IIf(Len(Hex(.bID(1))) < 2, "0", "") & Hex(.bID(1)), 16 _
             )
-            frm_editEID.fc_tb_eid.Text = intEid
+            frm_editEID.fe_tb_eid.Text = intEid
             If frm_editEID.ShowDialog() = DialogResult.OK Then
                 ' The values are compared as text, so confirming an unchanged ID leaves the file
                 ' status alone.
-                If CStr(intEid) <> frm_editEID.fc_tb_eid.Text Then
+                If CStr(intEid) <> frm_editEID.fe_tb_eid.Text Then
                     ' This reverses the parse above. For example, 266 becomes "10a", is padded to
                     ' "010a", and is then split into bytes &H01 and &H0A.
-                    sEidHex = Convert.ToString(CInt(frm_editEID.fc_tb_eid.Text), 16)
+                    sEidHex = Convert.ToString(CInt(frm_editEID.fe_tb_eid.Text), 16)
                     sEidHex = Microsoft.VisualBasic.Left("0000", 4 - Len(sEidHex)) & sEidHex
                     .bID(0) = Convert.ToByte(Microsoft.VisualBasic.Left(sEidHex, 2), 16)
                     .bID(1) = Convert.ToByte(Microsoft.VisualBasic.Right(sEidHex, 2), 16)
-                    tb_eventid.Text = frm_editEID.fc_tb_eid.Text
+                    tb_eventid.Text = frm_editEID.fe_tb_eid.Text
                     .bEITChg = True
                     ' The same first-change rule applies here as in the item handler.
                     If .sStatus <> "changed" Then

@@ -13,13 +13,13 @@ Partial Public Class EitEditorForm
     ''' <param name="e">Transfers event arguments of calling mouse click event</param>
     Private Sub tmFM_open_Click(sender As System.Object, e As System.EventArgs) Handles tmFM_open.Click, tmEM_Meta2EIT.Click, tmEM_ImportCPD.Click
         'Local declarations
-        Dim ic_CPD As System.Windows.Forms.ToolStripMenuItem
+        Dim ic_menu As System.Windows.Forms.ToolStripMenuItem
         Dim dlg_open As OpenFileDialog
         Dim sitem As String
-        Dim l_cpdi As Integer
+        Dim iCPDpath As Integer
 
         ' Set calling object to the respective ToolStripMenuItem and define a new OpenFileDialog
-        ic_CPD = CType(sender, System.Windows.Forms.ToolStripMenuItem)
+        ic_menu = CType(sender, System.Windows.Forms.ToolStripMenuItem)
         dlg_open = New OpenFileDialog
 
         'begin with block definition
@@ -29,7 +29,7 @@ Partial Public Class EitEditorForm
             .InitialDirectory = sDefEITPath
 
             'set selection switch from calling object name
-            Select Case CStr(ic_CPD.Name)
+            Select Case CStr(ic_menu.Name)
                 ' This handler serves three menu items, so the item name decides folder, filter
                 ' and single or multiple selection.
                 Case Is = "tmFM_open"
@@ -78,13 +78,13 @@ Partial Public Class EitEditorForm
                 Case Else
                     'CatCode for OpenFileDialog
                     'is in Main menu EITDetails -> Import sub menu -> one of user defined CPD import paths
-                    If Strings.Left(ic_CPD.Name, 7) = "CPDpath" Then
+                    If Strings.Left(ic_menu.Name, 7) = "CPDpath" Then
                         ' The menu item name carries the slot index after the "CPDpath" prefix,
                         ' e.g. "CPDpath3" gives 3 into aCPDpaths; a suffix that is not a whole
                         ' number makes CInt throw.
-                        l_cpdi = CInt(Replace(ic_CPD.Name, "CPDpath", ""))
+                        iCPDpath = CInt(Replace(ic_menu.Name, "CPDpath", ""))
                         .Multiselect = False
-                        .InitialDirectory = aCPDpaths(l_cpdi).spath
+                        .InitialDirectory = aCPDpaths(iCPDpath).spath
                         Select Case sLang
                             Case Is = "DE"
                                 .Filter = ".ecd-Dateien (*.ecd)|*.ecd"
@@ -105,7 +105,7 @@ Partial Public Class EitEditorForm
             'Show OpenFileDialog and evaluate DialogResults
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 'Begin selection switch dependent on origin of call
-                Select Case CStr(ic_CPD.Name)
+                Select Case CStr(ic_menu.Name)
                     ' The same name switch is taken again after the dialog closes, to choose the
                     ' routine for the chosen files.
                     Case Is = "tmFM_open"
@@ -155,7 +155,7 @@ Partial Public Class EitEditorForm
                     Case Else
                         'for call from user defined import CPD section, call import from CPD transfer routine
                         'with specific search paths given in selection dialog
-                        If Strings.Left(ic_CPD.Name, 7) = "CPDpath" Then
+                        If Strings.Left(ic_menu.Name, 7) = "CPDpath" Then
                             ' Only one file can be picked here, so FileName is the whole
                             ' selection.
                             tmImportCPD(.FileName)
@@ -520,7 +520,7 @@ Partial Public Class EitEditorForm
         'preserve old values for comparison with new ones
         sLangOld = sLang
         bCharSetOld = bEITCS
-        sCPDimportOld = CpdImportArticle
+        sCPDimportOld = sCPDImportType
         sDefECDPathOld = sDefECDPath
         sMetaUPDOld = sMetaUpdArt
 
@@ -543,9 +543,9 @@ Partial Public Class EitEditorForm
             Case Is = "tmPM_charset_none"
                 bEITCS = 0
             Case Is = "tmPM_cpim_append"
-                CpdImportArticle = "APPEND"
+                sCPDImportType = "APPEND"
             Case Is = "tmPM_cpim_override"
-                CpdImportArticle = "OVERRIDE"
+                sCPDImportType = "OVERRIDE"
             Case Is = "tmPM_cpim_setecdpath"
                 'Show FolderBrowseDialog
                 fb_ECDPath.SelectedPath = sDefECDPath
@@ -600,8 +600,8 @@ Partial Public Class EitEditorForm
             Case Is = "tmPM_cpim"
                 'check if CPD import flag (append/override) changed; if changed set the related registry item
                 'set the flag to the new status and call setting routine
-                If CpdImportArticle <> sCPDimportOld Then
-                    tmGetSetRegistry("CPDImportType", CpdImportArticle)
+                If sCPDImportType <> sCPDimportOld Then
+                    tmGetSetRegistry("CPDImportType", sCPDImportType)
                     tmSetPreferences("CPDImportType")
                 End If
                 'check if default ECD path changed; if not exit, else set the related registry item

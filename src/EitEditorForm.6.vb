@@ -164,7 +164,7 @@ Partial Public Class EitEditorForm ' EIT form
     ''' active one is refused.
     ''' </summary>
     Private Sub tmAddEditPRD(ienr As Integer, icnr As Integer)
-        Dim iw As Integer, blenh As Boolean, uPRDt As uPRDType
+        Dim iw As Integer, bModi As Boolean, uPRDt As uPRDType
         uPRDt.slcode = ""
         uPRDt.bFSK = 0
 
@@ -186,25 +186,25 @@ Partial Public Class EitEditorForm ' EIT form
         bBusy = True
         If frm_editPRD.ShowDialog = DialogResult.OK Then
             ' modify parental rating
-            blenh = False ' clear flag
+            bModi = False ' clear flag
             If frm_editPRD.tmGetPRDbPreload Then
-                If frm_editPRD.fp_tb_lcode.Text <> uPRDt.slcode Then blenh = True
+                If frm_editPRD.fp_tb_lcode.Text <> uPRDt.slcode Then bModi = True
                 ' This compares text, so "07" against a stored 7 counts as a modification.
-                If frm_editPRD.fp_tb_fsk.Text <> uPRDt.bFSK.ToString Then blenh = True
+                If frm_editPRD.fp_tb_fsk.Text <> uPRDt.bFSK.ToString Then bModi = True
             Else
-                blenh = True
+                bModi = True
                 ' When adding, an active rating with the same language code and value counts as a
                 ' duplicate. It beeps and adds nothing.
                 For iw = 0 To EitFiles(ienr).iCntPRD
                     If EitFiles(ienr).auPRD(iw).bAct And EitFiles(ienr).auPRD(iw).slcode = frm_editPRD.fp_tb_lcode.Text And EitFiles(ienr).auPRD(iw).bFSK = CByte(frm_editPRD.fp_tb_fsk.Text) Then
                         Beep()
-                        blenh = False
+                        bModi = False
                         Exit For
                     End If
                 Next iw
             End If
 
-            If blenh Then
+            If bModi Then
                 With EitFiles(iCurEIT)
                     .bEITChg = True
 
@@ -239,7 +239,7 @@ Partial Public Class EitEditorForm ' EIT form
     End Sub
 
     Private Sub tmDelPD_Click(sender As Object, e As EventArgs) Handles bu_delpd.Click ' delete parental rating
-        Dim iRes As MsgBoxResult, iw As Integer, blenh As Boolean
+        Dim iRes As MsgBoxResult, iw As Integer, bActive As Boolean
         bBusy = True
 
         ' ask for deleting parental rating
@@ -263,15 +263,15 @@ Partial Public Class EitEditorForm ' EIT form
                 .sStatus = "changed"
 
                 ' is parental rating set empty?
-                blenh = False
+                bActive = False
                 ' Inactive entries stay in the array, so only an active one keeps bPRD set.
                 For iw = 0 To .iCntPRD
                     If .auPRD(iw).bAct Then
-                        blenh = True
+                        bActive = True
                         Exit For
                     End If
                 Next iw
-                If Not blenh Then .bPRD = False ' clear flag
+                If Not bActive Then .bPRD = False ' clear flag
 
                 ' refill and update listview
                 tmFillDGV_PRD(iCurEIT)

@@ -125,7 +125,7 @@ Partial Public Class EitEditorForm
                 With EitFiles(iCurEIT)
                     ' OVERRIDE empties the file's CPD list first, using the same convention as the
                     ' import array: count -1 with a placeholder slot 0.
-                    If UCase(CpdImportArticle) = "OVERRIDE" Then
+                    If UCase(sCPDImportType) = "OVERRIDE" Then
                         ReDim .auCP(0)
                         .iCntCP = -1 'alle vorhandenen cpds entfernen
                         bEITchg = True
@@ -139,7 +139,7 @@ Partial Public Class EitEditorForm
                             ' With APPEND, tags already active in the file are skipped with a
                             ' message. With any setting other than APPEND or OVERRIDE, existing
                             ' entries stay and imported ones are added without a tag check.
-                            If UCase(CpdImportArticle) = "APPEND" Then 'gefundenen datensatz nur anhaengen, wenn tag noch frei
+                            If UCase(sCPDImportType) = "APPEND" Then 'gefundenen datensatz nur anhaengen, wenn tag noch frei
                                 For k = 0 To .iCntCP
                                     If .auCP(k).bAct And aut(j).bTag = .auCP(k).bTag Then
                                         bFirst = False 'wenn bereits in verwendung: ignorieren

@@ -32,7 +32,7 @@ Partial Public Class EitEditorForm
                 tmPM_cpim_append.Checked = False
                 ' Only the exact string "APPEND" ticks Append. An empty, Nothing or differently
                 ' spelled value shows Override.
-                Select Case CpdImportArticle
+                Select Case sCPDImportType
                     Case "APPEND"
                         tmPM_cpim_append.Checked = True
                     Case Else

@@ -2,15 +2,15 @@ Partial Public Class EitEditorForm
     Inherits System.Windows.Forms.Form
 
     Private Sub tmsetCDGenreItems() Handles cb_cd_kat.TextChanged, cb_cd_kat.SelectedIndexChanged
-        Dim istr As Integer
+        Dim iKat As Integer
 
         If cb_cd_kat.Text <> "" Then
             ' The first two characters of the category must be its number. It indexes
             ' ContentNibbleGroups, and the first genre becomes the default.
-            istr = CInt(Strings.Left(cb_cd_kat.Text, 2))
+            iKat = CInt(Strings.Left(cb_cd_kat.Text, 2))
             cb_cd_genre.Items.Clear()
-            cb_cd_genre.Items.AddRange(ContentNibbleGroups(istr))
-            cb_cd_genre.Text = ContentNibbleGroups(istr)(0)
+            cb_cd_genre.Items.AddRange(ContentNibbleGroups(iKat))
+            cb_cd_genre.Text = ContentNibbleGroups(iKat)(0)
             cb_cd_genre.Enabled = True
         Else
             cb_cd_genre.Items.Clear()
@@ -377,7 +377,7 @@ Partial Public Class EitEditorForm
 
         ipos += 1
         auEIT.uED.sLang = ""
-        For xstr = 1 To 3 '3-5.Byte : ISO 639 language _code
+        For iChar = 1 To 3 '3-5.Byte : ISO 639 language _code
             auEIT.uED.sLang &= Chr(abEIT(ipos))
             ipos += 1
         Next
@@ -388,20 +388,20 @@ Partial Public Class EitEditorForm
         Dim bTitleCS As Byte
         Dim abTmp() As Byte
 
-        For [cstr] = 1 To 2
+        For iField = 1 To 2
             itmp = abEIT(ipos) '6.Byte : event_name_length / 7.Byte : text_length
             ReDim abTmp(itmp - 1)
             If itmp > 0 Then
                 stmp = ""
                 bHexFound = False
-                For xstr = 1 To itmp
+                For iChar = 1 To itmp
                     ipos += 1
                     ' A first byte below 32 is a charset selector, not text, so it is recorded and
                     ' left out of the string.
-                    If xstr = 1 And abEIT(ipos) < 32 Then
+                    If iChar = 1 And abEIT(ipos) < 32 Then
                         bHexFound = True
                         bTitleCS = abEIT(ipos)
-                        If [cstr] = 1 Then
+                        If iField = 1 Then
                             auEIT.uED.bbCST = True
                             auEIT.uED.bTitleCS = abEIT(ipos)
                             ' Only the title's selector is copied to auEIT.bCS.
@@ -414,15 +414,15 @@ Partial Public Class EitEditorForm
                         ' Chr keeps one character per raw byte, so tmConvFromCS can get the bytes
                         ' back before decoding.
                         stmp &= Chr(abEIT(ipos)) '8-M .Byte : event_name_char / M-N .Byte : text_char
-                        abTmp(xstr - 1) = abEIT(ipos)
+                        abTmp(iChar - 1) = abEIT(ipos)
                     End If
                 Next
                 If bHexFound Then
                     stmp = tmConvFromCS(bTitleCS, stmp)
                 Else
-                    If [cstr] = 1 Then auEIT.uED.bbCST = False Else auEIT.uED.bbCSD = False
+                    If iField = 1 Then auEIT.uED.bbCST = False Else auEIT.uED.bbCSD = False
                 End If
-                If [cstr] = 1 Then
+                If iField = 1 Then
                     ' A field that decodes to empty leaves the earlier title or description in
                     ' place.
                     If stmp <> "" Then auEIT.uED.sTitle = stmp

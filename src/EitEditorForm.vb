@@ -7,7 +7,7 @@ Partial Public Class EitEditorForm
     Inherits System.Windows.Forms.Form
 
     Public sLang As String
-    Public CpdImportArticle As String
+    Public sCPDImportType As String
     Public bEITCS As Byte
     Public sDefEITPath As String
     Public sDefECDPath As String

@@ -23,21 +23,21 @@ Partial Class frm_editEID
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frm_editEID))
-        Me.fc_tb_eid = New System.Windows.Forms.TextBox()
+        Me.fe_tb_eid = New System.Windows.Forms.TextBox()
         Me.fe_bu_OK = New System.Windows.Forms.Button()
         Me.fe_bu_cancel = New System.Windows.Forms.Button()
         Me.fe_l_eid = New System.Windows.Forms.Label()
         Me.fe_l_info = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
-        'fc_tb_eid
+        'fe_tb_eid
         '
-        Me.fc_tb_eid.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.fc_tb_eid.Location = New System.Drawing.Point(105, 22)
-        Me.fc_tb_eid.MaxLength = 5
-        Me.fc_tb_eid.Name = "fc_tb_eid"
-        Me.fc_tb_eid.Size = New System.Drawing.Size(86, 22)
-        Me.fc_tb_eid.TabIndex = 0
+        Me.fe_tb_eid.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.fe_tb_eid.Location = New System.Drawing.Point(105, 22)
+        Me.fe_tb_eid.MaxLength = 5
+        Me.fe_tb_eid.Name = "fe_tb_eid"
+        Me.fe_tb_eid.Size = New System.Drawing.Size(86, 22)
+        Me.fe_tb_eid.TabIndex = 0
         '
         'fe_bu_OK
         '
@@ -88,7 +88,7 @@ Partial Class frm_editEID
         Me.Controls.Add(Me.fe_l_eid)
         Me.Controls.Add(Me.fe_bu_cancel)
         Me.Controls.Add(Me.fe_bu_OK)
-        Me.Controls.Add(Me.fc_tb_eid)
+        Me.Controls.Add(Me.fe_tb_eid)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
@@ -100,7 +100,7 @@ Partial Class frm_editEID
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents fc_tb_eid As System.Windows.Forms.TextBox
+    Friend WithEvents fe_tb_eid As System.Windows.Forms.TextBox
     Friend WithEvents fe_bu_OK As System.Windows.Forms.Button
     Friend WithEvents fe_bu_cancel As System.Windows.Forms.Button
     Friend WithEvents fe_l_eid As System.Windows.Forms.Label

@@ -16,8 +16,8 @@ Public Class frm_editEID
     ''' Setting DialogResult closes a modal dialog, so non-numeric input or input outside 1–65535
     ''' only beeps and leaves it open.
     ''' </summary>
-    Private Sub fc_bu_OK_Click(sender As Object, e As EventArgs) Handles fe_bu_OK.Click
-        If IsNumeric(fc_tb_eid.Text) AndAlso CInt(fc_tb_eid.Text) >= 1 AndAlso CInt(fc_tb_eid.Text) <= 65535 Then
+    Private Sub fe_bu_OK_Click(sender As Object, e As EventArgs) Handles fe_bu_OK.Click
+        If IsNumeric(fe_tb_eid.Text) AndAlso CInt(fe_tb_eid.Text) >= 1 AndAlso CInt(fe_tb_eid.Text) <= 65535 Then
             Me.DialogResult = DialogResult.OK
         Else
             Beep()

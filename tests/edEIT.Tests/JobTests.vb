@@ -136,9 +136,9 @@ Public Class JobTests
         OnUi(Sub()
                  Dim f As EitEditorForm = Main()
                  f.tmOpenFile(WriteShow())
-                 Dim m As Modal = New Modal().Dlg("frm_editEID", Submit("fe_bu_OK", "fc_tb_eid", "")) _
-                     .Dlg("frm_editEID", Submit("fe_bu_OK", "fc_tb_eid", "0")) _
-                     .Dlg("frm_editEID", Submit("fe_bu_OK", "fc_tb_eid", "513"))
+                 Dim m As Modal = New Modal().Dlg("frm_editEID", Submit("fe_bu_OK", "fe_tb_eid", "")) _
+                     .Dlg("frm_editEID", Submit("fe_bu_OK", "fe_tb_eid", "0")) _
+                     .Dlg("frm_editEID", Submit("fe_bu_OK", "fe_tb_eid", "513"))
                  Raise(C(Of Label)(f, "l_eventid"), "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))
                  Assert.True(m.Done)
                  Assert.Equal({2, 1}, Cur(f).bID)
@@ -601,7 +601,7 @@ Public Class JobTests
                  Click(f, "tmPM_lang_cs")
                  Click(f, "tmPM_charset_none")
                  Dim f2 As EitEditorForm = Restart()
-                 Assert.Equal({"CS", "0", "APPEND", dir}, {f2.sLang, CStr(f2.bEITCS), f2.CpdImportArticle, f2.sDefECDPath})
+                 Assert.Equal({"CS", "0", "APPEND", dir}, {f2.sLang, CStr(f2.bEITCS), f2.sCPDImportType, f2.sDefECDPath})
                  Assert.True(f2.bAutoMeta)
                  Assert.Equal("Soubor", Menu(f2, "tmFileMenu").Text)
                  Assert.True(Menu(f2, "tmPM_charset_none").Checked)
