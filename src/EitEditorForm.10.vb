@@ -145,8 +145,8 @@ Partial Public Class EitEditorForm
         Dim bCST, bCSeed As Byte
         Dim iLenItms, xlenDesc As Int32
         Dim iItm As Int32
-        Dim sBuf, xDescripor As String
-        Dim iNib1, iNib2 As Int32
+        Dim sBuf As String
+        Dim iNib1 As Int32
 
         ipos += 1
         auEIT.iCntEED += 1
@@ -238,7 +238,6 @@ Partial Public Class EitEditorForm
     ''' and returns the number of bytes appended.
     ''' </summary>
     Private Function tmEncodeExtendEvent(ByRef uEIT As uEITfileType, ByRef abEIT() As Byte) As Int32
-        ' step x10 Extended Events
         Dim lW As Int32 = 0
         Dim iEvLen As Int32
         Dim iDescLen As Int32
@@ -454,12 +453,10 @@ Partial Public Class EitEditorForm
     ''' </summary>
     Private Function tmEncodeContent(ByRef ueit As uEITfileType, ByRef abeit() As Byte) As Int32
         Dim iwork As Int32
-        Dim idt As Int32
         Dim i1 As Int32
         Dim tmep As String
         Dim tmep2 As String
         Dim TMEP3 As String
-        Dim i2 As Integer
         iwork = 2 ' 2 Bytes
         i1 = UBound(abeit)
         ReDim Preserve abeit(2 + i1 + iwork)
@@ -491,7 +488,7 @@ Partial Public Class EitEditorForm
     Private Function tmDecodeComponent(ByVal ipos As Int32, ByRef abEIT() As Byte, ByRef auEIT As uEITfileType) As Int32
         Dim ilen As Int32
         Dim tmep As String
-        Dim i1, iloads As Int32
+        Dim i1 As Int32
         ipos += 1
         auEIT.iCntCP += 1
         ReDim Preserve auEIT.auCP(auEIT.iCntCP)
@@ -599,7 +596,7 @@ Partial Public Class EitEditorForm
     ''' </summary>
     Private Function tmDecodeParental(ByRef ipos As Int32, ByRef abeit() As Byte, ByRef aueit As uEITfileType) As Int32
         Dim iLen, i1 As Int32
-        Dim i2, maxLoop2, maxloop1 As Int32
+        Dim i2, maxloop1 As Int32
         ipos += 1
         aueit.bPRD = True
 

@@ -1,10 +1,6 @@
 Partial Public Class EitEditorForm
     Inherits System.Windows.Forms.Form
 
-#Region "--- Declarations ---"
-
-#End Region
-
 #Region "--- Private Functions ---"
 
     ''' <summary>

@@ -1,22 +1,6 @@
 Partial Public Class EitEditorForm
     Inherits System.Windows.Forms.Form
 
-#Region "Declarations: Variables"
-    'Translations
-
-    'Work related
-
-    'EIT file related
-
-    'GUI: toggle EIT data editing
-
-    'Processing
-
-#End Region
-
-#Region "Declarations: Controls"
-#End Region
-
 #Region "GUI Events: EIT header"
     ''' <summary>
     ''' Applies a single header edit to EitFiles(iCurEIT), chosen by the sending control's Name, and

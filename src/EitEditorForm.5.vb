@@ -1,13 +1,6 @@
 Partial Public Class EitEditorForm
     Inherits System.Windows.Forms.Form
 
-#Region "Globale Variablen"
-
-#End Region
-
-#Region "Steuerelemente"
-#End Region
-
 #Region "Sub: Über-Dialog anzeigen"
 
     'Zeigt das Über-Fenster an

@@ -37,8 +37,6 @@ Public Class frm_editCPD
 
     End Sub
 
-#Region "1"
-
     'Erlaubt nur den Eintrag von Zahlen in der Textbox
     Private Sub tmKeyPressedOnlyNum(sender As Object, e As Windows.Forms.KeyPressEventArgs) Handles fc_tb_tag.KeyPress
         Dim intAsciicode As Integer
@@ -52,10 +50,6 @@ Public Class frm_editCPD
             End If
         End If
     End Sub
-
-#End Region
-
-#Region "1-2"
 
     'Prüft ob Stream, Typ-Code und Nr. belegt sind und im gültigen Wertebereich liegen
     Private Sub tmOK_Click(sender As Object, e As EventArgs) Handles fc_bu_ok.Click
@@ -92,19 +86,11 @@ Public Class frm_editCPD
         Me.Close()
     End Sub
 
-#End Region
-
-#Region "2"
-
     'Beim Aufruf der Form Canceln...
     Private Sub tmCancel_Click(sender As Object, e As EventArgs) Handles fc_bu_cancel.Click
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
     End Sub
-
-#End Region
-
-#Region "3"
 
     ' Setter und Getter für die Preload Var
     Public Sub tmSetCPDbPreload(ByVal bvar As Boolean)
@@ -114,7 +100,5 @@ Public Class frm_editCPD
     Public Function tmGetCPDbPreload() As Boolean
         Return bPreload
     End Function
-
-#End Region
 
 End Class

@@ -1,16 +1,10 @@
 Public Class frm_editEID
 
 
-#Region "1"
-
     Private Sub tmCancel_Click(sender As Object, e As EventArgs) Handles fe_bu_cancel.Click
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
     End Sub
-
-#End Region
-
-#Region "2"
 
     ''' <summary>
     ''' Setting DialogResult closes a modal dialog, so non-numeric input or input outside 1–65535
@@ -23,7 +17,5 @@ Public Class frm_editEID
             Beep()
         End If
     End Sub
-
-#End Region
 
 End Class

@@ -39,8 +39,6 @@ Public Class frm_editPRD
 
     End Sub
 
-#Region "1"
-
     'Erlaubt jeweils nur den Eintrag von Zahlen in den Textboxen
     Private Sub tmKeyPressedOnlyNum(sender As Object, e As Windows.Forms.KeyPressEventArgs) Handles fp_tb_fsk.KeyPress
         Dim intAsciicode As Integer
@@ -55,10 +53,6 @@ Public Class frm_editPRD
             End If
         End If
     End Sub
-
-#End Region
-
-#Region "1-2"
 
     'Prüft ob sich die gewünschte Eingabe im gültigen Wertebereich befindet
     Private Sub tmOK_Click(sender As Object, e As EventArgs) Handles fp_bu_ok.Click
@@ -111,19 +105,11 @@ Public Class frm_editPRD
         End If
     End Sub
 
-#End Region
-
-#Region "2"
-
     'Beim Aufruf der Form Canceln...
     Private Sub tmCancel_Click(sender As Object, e As EventArgs) Handles fp_bu_cancel.Click
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
     End Sub
-
-#End Region
-
-#Region "3"
 
     ' Setter und Getter für die Preload Var
     Public Sub tmSetPRDbPreload(ByVal bvar As Boolean)
@@ -133,7 +119,5 @@ Public Class frm_editPRD
     Public Function tmGetPRDbPreload() As Boolean
         Return bPreload
     End Function
-
-#End Region
 
 End Class
