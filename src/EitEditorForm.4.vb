@@ -29,7 +29,7 @@ Partial Public Class EitEditorForm
             .InitialDirectory = sDefEITPath
 
             'set selection switch from calling object name
-            Select Case CStr(ic_menu.Name)
+            Select Case ic_menu.Name
                 ' This handler serves three menu items, so the item name decides folder, filter
                 ' and single or multiple selection.
                 Case Is = "tmFM_open"
@@ -105,7 +105,7 @@ Partial Public Class EitEditorForm
             'Show OpenFileDialog and evaluate DialogResults
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
                 'Begin selection switch dependent on origin of call
-                Select Case CStr(ic_menu.Name)
+                Select Case ic_menu.Name
                     ' The same name switch is taken again after the dialog closes, to choose the
                     ' routine for the chosen files.
                     Case Is = "tmFM_open"
@@ -527,7 +527,7 @@ Partial Public Class EitEditorForm
         'set calling object to the specific ToolStripMenuItem
         'begin selection according to calling object name
         ic_menu = CType(sender, ToolStripMenuItem)
-        Select Case CStr(ic_menu.Name)
+        Select Case ic_menu.Name
             Case Is = "tmPM_lang_de"
                 sLang = "DE"
             Case Is = "tmPM_lang_en"

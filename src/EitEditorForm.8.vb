@@ -541,7 +541,7 @@ Partial Public Class EitEditorForm
                     ' entries in place. Without Clone, the rewrite would also reach groups 12, 13
                     ' and 14, which share one array. A shallow copy is enough, since the loop
                     ' replaces whole strings in the slots rather than altering a string.
-                    ContentNibbleGroups(15) = DirectCast(ContentNibbleGroups(12).Clone(), String())
+                    ContentNibbleGroups(15) = ContentNibbleGroups(12).Clone()
 
                     For i As Integer = 0 To 15
                         ' Every entry of group 15 becomes "NN | Benutzerdefiniert". Entry 15
@@ -584,7 +584,7 @@ Partial Public Class EitEditorForm
 
                     ContentNibbleGroups(13) = ContentNibbleGroups(12)
                     ContentNibbleGroups(14) = ContentNibbleGroups(12)
-                    ContentNibbleGroups(15) = DirectCast(ContentNibbleGroups(12).Clone(), String())
+                    ContentNibbleGroups(15) = ContentNibbleGroups(12).Clone()
 
                     For i As Integer = 0 To 15
                         ' Same rewrite for the English tables. "Reserved for future use" must stay

@@ -113,14 +113,14 @@ Partial Public Class EitEditorForm
                 strtmp = .uED.sTitle
                 iCnt2 = 0
                 If strtmp <> "" Then
-                    abTmp = CType(IIf(.uED.bbCST, tmConvToCS(.uED.bTitleCS, .uED.sTitle), System.Text.Encoding.Default.GetBytes(.uED.sTitle)), Byte())
+                    abTmp = IIf(.uED.bbCST, tmConvToCS(.uED.bTitleCS, .uED.sTitle), System.Text.Encoding.Default.GetBytes(.uED.sTitle))
                     iCnt2 = UBound(abTmp) + 1
                 End If
                 iCnt += CInt(IIf(.uED.bbCST, 1, 0)) + iCnt2
                 strtmp = .uED.sDesc
                 iCnt2 = 0
                 If strtmp <> "" Then
-                    abTmp = CType(IIf(.uED.bbCSD, tmConvToCS(.uED.bDescCS, .uED.sDesc), System.Text.Encoding.Default.GetBytes(.uED.sDesc)), Byte())
+                    abTmp = IIf(.uED.bbCSD, tmConvToCS(.uED.bDescCS, .uED.sDesc), System.Text.Encoding.Default.GetBytes(.uED.sDesc))
                     iCnt2 = UBound(abTmp) + 1
                 End If
                 iCnt += CInt(IIf(.uED.bbCSD, 1, 0)) + iCnt2
@@ -136,8 +136,8 @@ Partial Public Class EitEditorForm
             If (.bEE AndAlso (.sEEDtext <> "" Or .sEEDlang <> "" Or .sOPItms <> "")) Then
                 ' Line breaks in the items are counted as one space, or as two when a charset is
                 ' used.
-                sCRLF = CStr(IIf(.bbEEDCS, "  ", " "))
-                strtmp = CStr(IIf(.sOPItms = "", "", Replace(.sOPItms, vbCrLf, sCRLF)))
+                sCRLF = IIf(.bbEEDCS, "  ", " ")
+                strtmp = IIf(.sOPItms = "", "", Replace(.sOPItms, vbCrLf, sCRLF))
                 iCnt = 0
 
                 iStyp = 249
@@ -163,7 +163,7 @@ Partial Public Class EitEditorForm
                     If .auCP(i).bAct Then
                         strtmp = .auCP(i).sText
                         If strtmp <> "" Then
-                            abTmp = CType(IIf(.auCP(i).bbCS, tmConvToCS(.auCP(i).bCs, strtmp), System.Text.Encoding.Default.GetBytes(strtmp)), Byte())
+                            abTmp = IIf(.auCP(i).bbCS, tmConvToCS(.auCP(i).bCs, strtmp), System.Text.Encoding.Default.GetBytes(strtmp))
                             iCnt2 = UBound(abTmp) + 1
                         Else
                             iCnt2 = 0
@@ -269,10 +269,10 @@ Partial Public Class EitEditorForm
     End Function
 
     Private Function tmDecodeHeader(ByRef abEIT() As Byte, ByRef auEIT As uEITfileType) As Integer
-        auEIT.bID(0) = Convert.ToByte(Hex(abEIT(0)), 16)
-        auEIT.bID(1) = Convert.ToByte(Hex(abEIT(1)), 16)
+        auEIT.bID(0) = abEIT(0)
+        auEIT.bID(1) = abEIT(1)
 
-        Dim uz As UInt16 = Convert.ToUInt16(CStr(IIf(Len(Hex(abEIT(2))) < 2, "0", "")) & Hex(abEIT(2)) & CStr(IIf(Len(Hex(abEIT(3))) < 2, "0", "")) & Hex(abEIT(3)), 16)
+        Dim uz As UInt16 = Convert.ToUInt16(IIf(Len(Hex(abEIT(2))) < 2, "0", "") & Hex(abEIT(2)) & IIf(Len(Hex(abEIT(3))) < 2, "0", "") & Hex(abEIT(3)), 16)
 
         Dim ye, mo, da As Integer
         ' Bytes 2-3 hold a day count that is turned into year, month and day. For example, 0xC079
@@ -297,9 +297,9 @@ Partial Public Class EitEditorForm
         If InStr(lcD, "d") < InStr(lcD, "m") Then
             ' Hex of a byte reads its two BCD digits as decimal, so 0x12 gives "12". The stored
             ' time is UTC.
-            auEIT.dStartTime = CDate(CStr(da) & "." & CStr(mo) & "." & CStr(ye) & " " & Hex(abEIT(4)) & ":" & Hex(abEIT(5)) & ":" & Hex(abEIT(6))).ToLocalTime
+            auEIT.dStartTime = CDate(da & "." & mo & "." & ye & " " & Hex(abEIT(4)) & ":" & Hex(abEIT(5)) & ":" & Hex(abEIT(6))).ToLocalTime
         Else
-            auEIT.dStartTime = CDate(CStr(mo) & "/" & CStr(da) & "/" & CStr(ye) & " " & Hex(abEIT(4)) & ":" & Hex(abEIT(5)) & ":" & Hex(abEIT(6))).ToLocalTime
+            auEIT.dStartTime = CDate(mo & "/" & da & "/" & ye & " " & Hex(abEIT(4)) & ":" & Hex(abEIT(5)) & ":" & Hex(abEIT(6))).ToLocalTime
         End If
 
         ' The duration is kept as a time of day and cannot reach 24 hours, so longer values are
@@ -362,7 +362,7 @@ Partial Public Class EitEditorForm
         Dim se2 As String = Convert.ToString(idlen, 2)
         ' This packs 3 bits of bRes, 1 bit of bCA and 12 bits of idlen. bRes must be 0 to 7 and
         ' idlen 0 to 4095, or Strings.Left gets a negative length and throws.
-        twob = Strings.Left("000", 3 - Len(se1)) & se1 & CStr(IIf(uEIT.bCA, "1", "0")) & Strings.Left("000000000000", 12 - Len(se2)) & se2
+        twob = Strings.Left("000", 3 - Len(se1)) & se1 & IIf(uEIT.bCA, "1", "0") & Strings.Left("000000000000", 12 - Len(se2)) & se2
         abEIT(10) = Convert.ToByte(Strings.Left(twob, 8), 2)
         abEIT(11) = Convert.ToByte(Strings.Right(twob, 8), 2)
     End Sub
