@@ -33,7 +33,7 @@ Partial Public Class EitEditorForm
                 ' This handler serves three menu items, so the item name decides folder, filter
                 ' and single or multiple selection.
                 Case Is = "tmFM_open"
-                    'CatCode for OpenFileDialog
+                    'Filter for OpenFileDialog
                     'is in Main menu File -> Open
                     Select Case sLang
                         Case Is = "DE"
@@ -46,8 +46,8 @@ Partial Public Class EitEditorForm
                             .Filter = ".eit-Files (*.eit)|*.eit"
                     End Select
                 Case Is = "tmEM_Meta2EIT"
-                    'CatCode for OpenFileDialog
-                    'is in Main menu EITDetails -> Meta2EIT
+                    'Filter for OpenFileDialog
+                    'is in Main menu Extras -> Meta2EIT
                     Select Case sLang
                         Case Is = "DE"
                             .Filter = ".ts.meta-Dateien (*.ts.meta)|*.ts.meta"
@@ -59,8 +59,8 @@ Partial Public Class EitEditorForm
                             .Filter = ".ts.meta-Files (*.ts.meta)|*.ts.meta"
                     End Select
                 Case Is = "tmEM_ImportCPD"
-                    'CatCode for OpenFileDialog
-                    'is in Main menu EITDetails -> Import CPD
+                    'Filter for OpenFileDialog
+                    'is in Main menu Extras -> Import CPD
                     .Multiselect = False
                     .InitialDirectory = sDefECDPath
                     Select Case sLang
@@ -76,8 +76,8 @@ Partial Public Class EitEditorForm
                 ' Import items built at run time are named "CPDpath" followed by a number; any
                 ' other name leaves the filter unset.
                 Case Else
-                    'CatCode for OpenFileDialog
-                    'is in Main menu EITDetails -> Import sub menu -> one of user defined CPD import paths
+                    'Filter for OpenFileDialog
+                    'is in Main menu Extras -> Import sub menu -> one of user defined CPD import paths
                     If Strings.Left(ic_menu.Name, 7) = "CPDpath" Then
                         ' The menu item name carries the slot index after the "CPDpath" prefix,
                         ' e.g. "CPDpath3" gives 3 into aCPDpaths; a suffix that is not a whole
@@ -235,7 +235,7 @@ Partial Public Class EitEditorForm
             ' extension, e.g. "C:\rec\show.eit" gives "C:\rec\show".
             .FileName = Strings.Left(EitFiles(iCurEIT).sFileName, Len(EitFiles(iCurEIT).sFileName) - 4)
 
-            'set SaveFileDialog CatCodes from which section is called
+            'set SaveFileDialog Filters from which section is called
             Select Case sCaller
                 Case Is = "tmEM_ExportXML"
                     'call from export .eit to .xml section
@@ -256,7 +256,7 @@ Partial Public Class EitEditorForm
                     ' Keeps only the part after the last backslash, so the dialog opens in the ECD
                     ' folder instead of the .eit folder, e.g. "C:\rec\show" gives "show".
                     .FileName = Strings.Right(.FileName, Len(.FileName) - InStrRev(.FileName, IO.Path.DirectorySeparatorChar))
-                    'set CatCode
+                    'set Filter
                     Select Case sLang
                         Case Is = "DE"
                             .Filter = ".ecd-Dateien (*.ecd)|*.ecd"
@@ -269,7 +269,7 @@ Partial Public Class EitEditorForm
                     End Select
                 Case Else
                     'any other call
-                    'set CatCode for .eit files
+                    'set Filter for .eit files
                     Select Case sLang
                         Case Is = "DE"
                             .Filter = ".eit-Dateien (*.eit)|*.eit"
@@ -547,7 +547,7 @@ Partial Public Class EitEditorForm
             Case Is = "tmPM_cpim_override"
                 sCPDImportType = "OVERRIDE"
             Case Is = "tmPM_cpim_setecdpath"
-                'Show FolderBrowseDialog
+                'Show FolderBrowserDialog
                 fb_ECDPath.SelectedPath = sDefECDPath
                 ' The folder changes only when the dialog ends with OK.
                 If fb_ECDPath.ShowDialog = Windows.Forms.DialogResult.OK Then

@@ -84,7 +84,7 @@ Partial Public Class EitEditorForm ' EIT form
                     .auCP(icnr).bAct = True ' mark as active
                     ' 15 is binary 1111, which sets all four reserved bits to one, as EN 300 468
                     ' expects for reserved fields.
-                    .auCP(icnr).bRes = 15 ' reserved according to DN-EN-300-468
+                    .auCP(icnr).bRes = 15 ' reserved according to EN 300 468
                     .auCP(icnr).bStream = CByte(frm_editCPD.fc_cb_str.Text)
                     .auCP(icnr).bType = Convert.ToByte(frm_editCPD.fc_cb_code.Text, 16)
                     .auCP(icnr).bTag = CByte(frm_editCPD.fc_tb_tag.Text)
