@@ -4,7 +4,7 @@ Partial Public Class EitEditorForm
 #Region "Sub: Über-Dialog anzeigen"
 
     'Zeigt das Über-Fenster an
-    Private Sub tmIM_über_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmHM_about.Click
+    Private Sub tmHM_about_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmHM_about.Click
         Dim sCredits As String
 
         sCredits = "Alex (EN), Carlos (ES), Pavel (CS)"
